@@ -403,6 +403,14 @@ Public Class PscChannelControl
 #End Region
 
 #Region " UserControl deo "
+    Private Sub ToolStrip1_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+        ' Remembers where the control was grabbed, and the box the pointer must leave before a
+        ' drag starts.
+        mousePositionInControl = New Point(e.X, e.Y)
+        Dim dragSize As Size = SystemInformation.DragSize
+        dragBoxFromMouseDown = New Rectangle(New Point(e.X - (dragSize.Width \ 2), e.Y - (dragSize.Height \ 2)), dragSize)
+    End Sub
+
     Private Sub ToolStrip1_MouseMove(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles ToolStrip1.MouseMove
 
         If (e.Button And MouseButtons.Left) = MouseButtons.Left Then

@@ -120,6 +120,12 @@ Friend Interface IChannel
     Event ReportServoPositionRequest As ReportPositionEventHandler
 
     ''' <summary>
+    ''' Event called when move is called, carrying the position command for the PSC
+    ''' </summary>
+    ''' <remarks></remarks>
+    Event PositionCommand As PositionCommandEventHandler
+
+    ''' <summary>
     ''' Generic Channel Changed event to use in a listbox binding. Changed when any other event changes
     ''' </summary>
     ''' <remarks></remarks>

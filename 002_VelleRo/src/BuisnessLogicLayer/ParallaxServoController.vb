@@ -77,7 +77,7 @@ Public Class ParallaxServoController
     ''' <summary>
     ''' List indexing, so an index outside the channel list throws ArgumentOutOfRangeException.
     ''' </summary>
-    Default Public Property Channel(ByVal index As Integer) As PscChannel
+    Public Property Channel(ByVal index As Integer) As PscChannel
         Get
             Return Me._channels(index)
         End Get
@@ -119,6 +119,55 @@ Public Class ParallaxServoController
     Public Sub RemoveChannel(ByVal ch As PscChannel)
         Me._channels.Remove(ch)
     End Sub
+
+#Region " PSC Channels "
+    ''' <summary>
+    ''' Creates a channel of this board, kept in its channel list, whose commands go to this port.
+    ''' </summary>
+    Public Function CreateNewChannel(ByVal channelId As Integer) As PscChannel
+        Return AddChannel(New PscChannel(channelId, Me.Id))
+    End Function
+
+    ''' <summary>
+    ''' Creates a copy of the given channel, kept in this board's channel list.
+    ''' </summary>
+    Public Function CreateNewChannel(ByVal channel As PscChannel) As PscChannel
+        Return AddChannel(New PscChannel(channel.ChannelId, channel.PscId, channel.Max, channel.Min, _
+            channel.Position, channel.Ramp, channel.Inverse, channel.Delay, channel.Grouped))
+    End Function
+
+    Private Function AddChannel(ByVal channel As PscChannel) As PscChannel
+        WireChannel(channel)
+        Me._channels.Add(channel)
+        Return channel
+    End Function
+
+    ''' <summary>
+    ''' Hands a channel's position commands and position reports on to this board.
+    ''' </summary>
+    Private Sub WireChannel(ByVal channel As PscChannel)
+        AddHandler channel.PositionCommand, AddressOf PositonCommandHandler
+        AddHandler CType(channel, IChannel).ReportServoPositionRequest, AddressOf ReportServoPosition
+    End Sub
+
+    ''' <summary>
+    ''' Makes a peer group of master holding child. The group's own PositionCommand carries the
+    ''' commands of the master and of every child.
+    ''' </summary>
+    Public Function CreatePeerGroup(ByVal master As PscChannel, ByVal child As PscChannel) As PeerChannel
+        Dim peerGroup As PeerChannel = PeerChannel.CreateNewGroup(master, child)
+        AddHandler peerGroup.PositionCommand, AddressOf PositonCommandHandler
+        AddHandler CType(peerGroup, IChannel).ReportServoPositionRequest, AddressOf ReportServoPosition
+        WireChannel(peerGroup.ChildChannel(0))
+        Return peerGroup
+    End Function
+
+    Public Function AddPeerChild(ByVal group As PeerChannel, ByVal newChild As PscChannel) As PeerChannel
+        Dim index As Integer = PeerChannel.AddPeerChild(group, newChild)
+        WireChannel(group.ChildChannel(index))
+        Return group
+    End Function
+#End Region
 
 #Region " Serial Functions "
     Public Sub OpenSerialPort()

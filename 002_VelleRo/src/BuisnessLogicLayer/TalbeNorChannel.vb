@@ -20,7 +20,7 @@ Namespace BuisnessLogicLayer
         Protected _pscId As Integer
 #End Region
 #Region "Events"
-        Public Event PositionCommand As PositionCommandEventHandler
+        Public Event PositionCommand As PositionCommandEventHandler Implements IChannel.PositionCommand
         Public Event PositionChanged As EventHandler Implements IChannel.PositionChanged
         Public Event RampChanged As EventHandler Implements IChannel.RampChanged
         Public Event MaxChanged As EventHandler Implements IChannel.MaxChanged
@@ -628,7 +628,7 @@ Namespace BuisnessLogicLayer
                 _channelObject = value
             End Set
         End Property
-        Default Public ReadOnly Property Channel(ByVal i As Integer) As String
+        Default Public ReadOnly Property Item(ByVal i As Integer) As String
             Get
                 ' Returns the i-th part of the string split on "_". An index past the last part
                 ' throws IndexOutOfRangeException.

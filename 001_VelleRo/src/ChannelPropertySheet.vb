@@ -155,10 +155,11 @@ Public Class ChannelPropertySheet
 
         'Update Parent Channel
         ICh.Max = txtMax.Text
+        ' Min is set first, so that a Min above the position raises the slider to it.
+        ICh.Min = txtMin.Text
         ' Position comes from the slider, not from txtPosition. A value set by typing reaches the
         ' channel only here.
         ICh.Position = Slider.Value
-        ICh.Min = txtMin.Text
         ICh.Ramp = txtRamp.Text
         ICh.Inverse = chkInverse.Checked
         ICh.move()

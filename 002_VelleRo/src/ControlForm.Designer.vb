@@ -324,6 +324,7 @@ Partial Class ControlForm
     '
     Me.txtSequenceSelector.Name = "txtSequenceSelector"
     Me.txtSequenceSelector.Size = New System.Drawing.Size(45, 25)
+    Me.txtSequenceSelector.TextBox.MinimumSize = New System.Drawing.Size(45, 0)
     Me.txtSequenceSelector.ToolTipText = "Sequence"
     '
     'RunButton
@@ -348,6 +349,7 @@ Partial Class ControlForm
     '
     Me.txtSequenceDelay.Name = "txtSequenceDelay"
     Me.txtSequenceDelay.Size = New System.Drawing.Size(45, 25)
+    Me.txtSequenceDelay.TextBox.MinimumSize = New System.Drawing.Size(45, 0)
     Me.txtSequenceDelay.ToolTipText = "Group Delay"
     '
     'FileToolStripMenuItem

@@ -539,6 +539,8 @@ Public Class ControlForm
   Private Sub Project1_LoadProject(ByVal sender As Object, ByVal e As EventArgs) Handles Project1.LoadProject
     Dim proj As Project = CType(sender, Project)
     Dim dt As DataTable = proj.PscChannel
+    SetPscBaud(proj.Psc)
+    AddPscBaudToPscMenuItems(Psc)
     Try
       For Each row As Project.PscChannelRow In dt.Rows
         'create new channel
@@ -929,6 +931,7 @@ Public Class ControlForm
     SaveFileDialog1.Filter = "XML files|*.xml"
     SaveFileDialog1.FileName = "*.xml"
     If SaveFileDialog1.ShowDialog() = Windows.Forms.DialogResult.OK Then
+      Me.Project1.OnUpdateProject(Psc, channelControls)
       ' InStr is non-zero when ".xml" occurs anywhere in the name. Only names without it get the
       ' extension appended.
       If InStr(SaveFileDialog1.FileName, ".xml") Then

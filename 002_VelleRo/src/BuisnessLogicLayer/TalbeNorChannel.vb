@@ -103,9 +103,9 @@ Namespace BuisnessLogicLayer
 
                 Select Case value
                     Case Is < _min
-                        _position = _min
+                        value = _min
                     Case Is > _max
-                        _position = _max
+                        value = _max
                 End Select
                 If _position <> value Then
                     _position = value

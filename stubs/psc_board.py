@@ -19,6 +19,7 @@ import select
 import struct
 import termios
 import time
+import tty
 
 SPEEDS = {termios.B2400: 2400, termios.B38400: 38400}
 IN_OPEN, IN_CLOSE_WRITE, IN_CLOSE_NOWRITE = 0x20, 0x08, 0x10
@@ -30,10 +31,10 @@ class Board:
         self.version = version
         self.log = log
         self.positions = {}
-        self.master, slave = pty.openpty()
-        self.slave_name = os.ttyname(slave)
-        os.close(slave)
-        self.own_closes = 0
+        # The board keeps a descriptor of the port's side too, to drop what the program left.
+        self.master, self.slave = pty.openpty()
+        tty.setraw(self.slave)
+        self.slave_name = os.ttyname(self.slave)
         self.switching = False
         libc = ctypes.CDLL(None, use_errno=True)
         self.watch = libc.inotify_init1(os.O_NONBLOCK)
@@ -48,10 +49,7 @@ class Board:
 
     def drop_unread(self):
         """Drops what the board sent and the program did not read."""
-        fd = os.open(self.slave_name, os.O_RDWR | os.O_NOCTTY | os.O_NONBLOCK)
-        termios.tcflush(fd, termios.TCIFLUSH)
-        os.close(fd)
-        self.own_closes += 1
+        termios.tcflush(self.slave, termios.TCIFLUSH)
 
     def port_closes(self):
         try:
@@ -62,10 +60,7 @@ class Board:
         while i < len(events):
             _, _, _, length = struct.unpack_from("iIII", events, i)
             i += 16 + length
-            if self.own_closes:
-                self.own_closes -= 1
-            else:
-                closes += 1
+            closes += 1
         return closes
 
     def take(self, buf):
@@ -135,8 +130,6 @@ class Board:
                         # left at the old speed never reaches it there.
                         time.sleep(0.05)
                         self.drop_unread()
-            elif ready.get(self.master, 0) & select.POLLHUP:
-                time.sleep(0.01)
 
 
 def main():

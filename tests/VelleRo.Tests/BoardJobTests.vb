@@ -73,4 +73,37 @@ Public Class BoardJobTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub DiscoverPsc_AfterMovesAndASpeedChange_FindsTheBoardsAgain()
+        Dim form As ControlForm = StartProgram()
+        Try
+            Dim control As PscChannelControl = OpenChannel(form, 0, 2)
+            Dim mark As Integer = LogLines(0).Count
+            control.chkActive.Checked = True
+            Slide(control.Slider, 900)
+            MenuItem(form.PSCToolStripMenuItem, "PSC (0)", "N38k4").PerformClick()
+            Slide(control.Slider, 800)
+            mark += LoggedSince(0, mark, "move 2 ramp 7 position 900", "speed 38400", "move 2 ramp 7 position 800").Count
+            Dim texts As List(Of String) = MessageBoxTexts(Sub() form.ResetToolStripMenuItem.PerformClick())
+            Assert.Single(texts)
+            Assert.Equal("| PSC(0) /dev/ttyUSB0 N38k4 1.4 || PSC(1) /dev/ttyUSB1 N38k4 1.4 |", form.lblComPort.Text)
+            Assert.Empty(ChannelControls(form))
+            Assert.True(MenuItem(form.PSCToolStripMenuItem, "PSC (0)", "N38k4").Checked)
+            Assert.False(MenuItem(form.ChannelsToolStripMenuItem, "PSC (0)", "Channel 2").Checked)
+            LoggedSince(0, mark, "version")
+        Finally
+            MenuItem(form.PSCToolStripMenuItem, "PSC (0)", "N2400").PerformClick()
+            form.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ClosingTheWindow_ClosesEveryPort()
+        Dim form As ControlForm = StartProgram()
+        Dim boards As List(Of ParallaxServoController) = DirectCast(GetType(ControlForm).GetField("Psc", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(form), List(Of ParallaxServoController))
+        Assert.Equal({True, True}, boards.Select(Function(b) b.IsSerialPortOpen()))
+        form.Close()
+        Assert.Equal({False, False}, boards.Select(Function(b) b.IsSerialPortOpen()))
+    End Sub
+
 End Class

@@ -541,6 +541,7 @@ Public Class ControlForm
     Dim dt As DataTable = proj.PscChannel
     SetPscBaud(proj.Psc)
     AddPscBaudToPscMenuItems(Psc)
+    Me.lblComPort.Text = String.Concat(Psc)
     Try
       For Each row As Project.PscChannelRow In dt.Rows
         'create new channel

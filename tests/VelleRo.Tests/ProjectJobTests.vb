@@ -29,6 +29,7 @@ Public Class ProjectJobTests
             AnswerFileDialog(form.OpenFileDialog1, file, Sub() form.ProjectToolStripMenuItem.PerformClick())
             Assert.Equal("speed 38400", LogLines(0).Skip(mark).First())
             Assert.True(MenuItem(form.PSCToolStripMenuItem, "PSC (0)", "N38k4").Checked)
+            Assert.StartsWith("| PSC(0) /dev/ttyUSB0 N38k4 1.4 |", form.lblComPort.Text)
             Dim controls As List(Of PscChannelControl) = ChannelControls(form).OrderBy(Function(c) c.Name).ToList()
             Assert.Equal({"PscChannelControl03", "PscChannelControl05"}, controls.Select(Function(c) c.Name))
             Assert.Equal(New Point(40, 60), controls(0).Location)

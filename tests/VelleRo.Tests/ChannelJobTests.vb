@@ -2,17 +2,6 @@
 <Collection("boards")>
 Public Class ChannelJobTests
 
-    Private Shared Function OpenSheet(ByVal control As PscChannelControl) As ChannelPropertySheet
-        control.tsbProperties.PerformClick()
-        Application.DoEvents()
-        Return Application.OpenForms.OfType(Of ChannelPropertySheet)().Single()
-    End Function
-
-    Private Shared Sub Group(ByVal control As PscChannelControl, ByVal itemName As String)
-        control.tsdbGroup.DropDownItems.OfType(Of ToolStripMenuItem)().Single(Function(i) i.Name = itemName).PerformClick()
-        Application.DoEvents()
-    End Sub
-
     <Fact>
     Public Sub ChannelsMenu_AddsAControlBoundToTheChannel_AndRemovesIt()
         Dim form As ControlForm = StartProgram()

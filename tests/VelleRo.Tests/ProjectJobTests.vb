@@ -10,7 +10,7 @@ Public Class ProjectJobTests
             Dim alone As PscChannelControl = OpenChannel(form, 0, 3)
             Dim leader As PscChannelControl = OpenChannel(form, 0, 5)
             OpenChannel(form, 0, 6)
-            leader.tsdbGroup.DropDownItems.OfType(Of ToolStripMenuItem)().Single(Function(i) i.Name = "PSC_0_Channel_6").PerformClick()
+            Group(leader, "PSC_0_Channel_6")
             alone.Location = New Point(40, 60)
             alone.chkActive.Checked = True
             Slide(alone.Slider, 900)

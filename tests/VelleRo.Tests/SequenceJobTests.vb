@@ -29,6 +29,7 @@ Public Class SequenceJobTests
     Public Sub AddUpdateDelete_EditTheRecords_AndAMissingNumberIsAsked()
         Dim form As ControlForm = StartProgram()
         Try
+            Assert.Equal({45, 45}, {form.txtSequenceSelector.TextBox.Width, form.txtSequenceDelay.TextBox.Width})
             Dim control As PscChannelControl = Record(form, 900, 400)
             Assert.Equal({"1:8@900", "2:8@400"}, Recorded(form))
             Assert.Equal(2, form.DataGridView1.Rows.Count)
@@ -118,9 +119,8 @@ Public Class SequenceJobTests
         Try
             Dim leader As PscChannelControl = OpenChannel(form, 0, 3)
             OpenChannel(form, 0, 5)
-            leader.tsdbGroup.DropDownItems.OfType(Of ToolStripMenuItem)().Single(Function(i) i.Name = "PSC_0_Channel_5").PerformClick()
-            leader.tsbProperties.PerformClick()
-            Dim sheet As ChannelPropertySheet = Application.OpenForms.OfType(Of ChannelPropertySheet)().Single()
+            Group(leader, "PSC_0_Channel_5")
+            Dim sheet As ChannelPropertySheet = OpenSheet(leader)
             sheet.txtChildOffset.Text = "100"
             Raise(sheet.txtChildOffset, "OnLostFocus", EventArgs.Empty)
             sheet.chkChildInverse.Checked = True

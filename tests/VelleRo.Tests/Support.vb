@@ -62,6 +62,19 @@ Friend Module Support
         Return ChannelControls(form).Single(Function(c) c.Name = "PscChannelControl" & board & channel)
     End Function
 
+    ''' <summary>The control's Properties button, and the sheet it opens.</summary>
+    Function OpenSheet(ByVal control As PscChannelControl) As ChannelPropertySheet
+        control.tsbProperties.PerformClick()
+        Application.DoEvents()
+        Return Application.OpenForms.OfType(Of ChannelPropertySheet)().Single()
+    End Function
+
+    ''' <summary>Checks or unchecks an item of the control's group drop-down, such as "PSC_0_Channel_5".</summary>
+    Sub Group(ByVal control As PscChannelControl, ByVal itemName As String)
+        control.tsdbGroup.DropDownItems.OfType(Of ToolStripMenuItem)().Single(Function(i) i.Name = itemName).PerformClick()
+        Application.DoEvents()
+    End Sub
+
     ''' <summary>Raises a control's event as a user's input does, through its On... method.</summary>
     Sub Raise(ByVal target As Object, ByVal onMethod As String, ByVal e As EventArgs)
         target.GetType().GetMethod(onMethod, Hidden Or BindingFlags.Public, Nothing, {e.GetType()}, Nothing).Invoke(target, {e})

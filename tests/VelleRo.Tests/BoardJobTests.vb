@@ -1,12 +1,12 @@
 ''' <summary>
 ''' Jobs that end on a board: run with stand-in boards at 2400 (/dev/ttyUSB0, PSC 0) and 38400
-''' (/dev/ttyUSB1, PSC 1).
+''' (/dev/ttyUSB1, PSC 1), and a port that fails to open (/dev/ttyUSB2).
 ''' </summary>
 <Collection("boards")>
 Public Class BoardJobTests
 
     <Fact>
-    Public Sub Start_FindsEachBoardAtItsSpeed_AndBuildsTheMenus()
+    Public Sub Start_FindsEachBoardAtItsSpeed_PassingOverAPortThatFails_AndBuildsTheMenus()
         Dim form As ControlForm = StartProgram()
         Try
             Assert.Equal("| PSC(0) /dev/ttyUSB0 N2400 1.4 || PSC(1) /dev/ttyUSB1 N38k4 1.4 |", form.lblComPort.Text)

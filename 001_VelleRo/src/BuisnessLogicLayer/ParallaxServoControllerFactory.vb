@@ -72,49 +72,54 @@ Public Class ParallaxServoControllerFactory
 
         Try
             For Each serialPortName In SerialPortNames
-
-                ' Open connection @ 2400
-                Dim connection As SerialPort = My.Computer.Ports.OpenSerialPort(serialPortName, N2400)
-                Dim cReturn As String
-
+                ' A port that fails to open or to answer is passed over, so the other ports are
+                ' still probed and the boards already found are kept.
                 Try
-                    cReturn = PingForPSC(connection)
 
-                    If Not cReturn Is Nothing Then
+                    ' Open connection @ 2400
+                    Dim connection As SerialPort = My.Computer.Ports.OpenSerialPort(serialPortName, N2400)
+                    Dim cReturn As String
 
-                        ' New PSC at 2400 Baud
-                        Dim psc As ParallaxServoController = New ParallaxServoController(serialPortName, N2400, cReturn)
-                        pscGenericList.Add(psc)
-                        ' Id is the position in the result list, so ids run 0, 1, 2 in discovery
-                        ' order.
-                        Dim Id As Integer = pscGenericList.IndexOf(psc)
-                        pscGenericList.Item(Id).Id = Id
+                    Try
+                        cReturn = PingForPSC(connection)
 
-                    End If
-                Finally
-                    ' Disposed before the next speed opens, so the same port name is free again.
-                    CType(connection, IDisposable).Dispose()
+                        If Not cReturn Is Nothing Then
+
+                            ' New PSC at 2400 Baud
+                            Dim psc As ParallaxServoController = New ParallaxServoController(serialPortName, N2400, cReturn)
+                            pscGenericList.Add(psc)
+                            ' Id is the position in the result list, so ids run 0, 1, 2 in discovery
+                            ' order.
+                            Dim Id As Integer = pscGenericList.IndexOf(psc)
+                            pscGenericList.Item(Id).Id = Id
+
+                        End If
+                    Finally
+                        ' Disposed before the next speed opens, so the same port name is free again.
+                        CType(connection, IDisposable).Dispose()
+                    End Try
+
+                    ' Open Connection @ 38.400
+                    Dim connection38400 As SerialPort = My.Computer.Ports.OpenSerialPort(serialPortName, N38k4)
+
+                    Try
+                        cReturn = PingForPSC(connection38400)
+
+                        If Not cReturn Is Nothing Then
+
+                            ' New PSC at 38400 Baud
+                            Dim psc As ParallaxServoController = New ParallaxServoController(serialPortName, N38k4, cReturn)
+                            pscGenericList.Add(psc)
+                            Dim Id As Integer = pscGenericList.IndexOf(psc)
+                            pscGenericList.Item(Id).Id = Id
+
+                        End If
+                    Finally
+                        CType(connection38400, IDisposable).Dispose()
+                    End Try
+
+                Catch ex As Exception
                 End Try
-
-                ' Open Connection @ 38.400
-                Dim connection38400 As SerialPort = My.Computer.Ports.OpenSerialPort(serialPortName, N38k4)
-
-                Try
-                    cReturn = PingForPSC(connection38400)
-
-                    If Not cReturn Is Nothing Then
-
-                        ' New PSC at 38400 Baud
-                        Dim psc As ParallaxServoController = New ParallaxServoController(serialPortName, N38k4, cReturn)
-                        pscGenericList.Add(psc)
-                        Dim Id As Integer = pscGenericList.IndexOf(psc)
-                        pscGenericList.Item(Id).Id = Id
-
-                    End If
-                Finally
-                    CType(connection38400, IDisposable).Dispose()
-                End Try
-
             Next
 
         Catch ex As System.UnauthorizedAccessException

@@ -17,8 +17,8 @@ Public Class ParallaxServoControllerFactory
 
 
     ''' <summary>
-    ''' Probes every serial port on the machine. Returns Nothing when an error is shown here, and
-    ''' also when any port fails during probing, which discards controllers already found.
+    ''' Probes every serial port on the machine, passing over a port that fails. Returns Nothing
+    ''' when an error is shown here.
     ''' </summary>
     Public Shared Function GetPSCs() As List(Of ParallaxServoController)
 
@@ -51,37 +51,42 @@ Public Class ParallaxServoControllerFactory
         Try
 
             For Each portName In SerialPortNames
-                ' Each port is probed at 2400 and then at 38400, so one port can yield an entry at
-                ' each rate.
-                Using N2400SerialConnection As SerialPort = My.Computer.Ports.OpenSerialPort(portName, N2400)
-                    pscVersion = Me.PingForPSC(N2400SerialConnection)
+                ' A port that fails to open or to answer is passed over, so the other ports are
+                ' still probed and the boards already found are kept.
+                Try
+                    ' Each port is probed at 2400 and then at 38400, so one port can yield an entry at
+                    ' each rate.
+                    Using N2400SerialConnection As SerialPort = My.Computer.Ports.OpenSerialPort(portName, N2400)
+                        pscVersion = Me.PingForPSC(N2400SerialConnection)
 
-                    If Not pscVersion Is Nothing Then
-                        Dim psc As New ParallaxServoController(portName, N2400, pscVersion)
-                        pscGenericList.Add(psc)
+                        If Not pscVersion Is Nothing Then
+                            Dim psc As New ParallaxServoController(portName, N2400, pscVersion)
+                            pscGenericList.Add(psc)
 
-                        ' Id is the list position, so ids run 0, 1, 2, … in discovery order.
-                        Dim idx As Integer = pscGenericList.IndexOf(psc)
+                            ' Id is the list position, so ids run 0, 1, 2, … in discovery order.
+                            Dim idx As Integer = pscGenericList.IndexOf(psc)
 
-                        pscGenericList(idx).Id = idx
-                    End If
+                            pscGenericList(idx).Id = idx
+                        End If
 
-                End Using
+                    End Using
 
-                ' The previous Using block has already closed the port before it is reopened at
-                ' the new rate.
-                Using N38K4SerialConnection As SerialPort = My.Computer.Ports.OpenSerialPort(portName, N38k4)
-                    pscVersion = Me.PingForPSC(N38K4SerialConnection)
+                    ' The previous Using block has already closed the port before it is reopened at
+                    ' the new rate.
+                    Using N38K4SerialConnection As SerialPort = My.Computer.Ports.OpenSerialPort(portName, N38k4)
+                        pscVersion = Me.PingForPSC(N38K4SerialConnection)
 
-                    If Not pscVersion Is Nothing Then
-                        Dim psc As New ParallaxServoController(portName, N38k4, pscVersion)
-                        pscGenericList.Add(psc)
+                        If Not pscVersion Is Nothing Then
+                            Dim psc As New ParallaxServoController(portName, N38k4, pscVersion)
+                            pscGenericList.Add(psc)
 
-                        Dim idx As Integer = pscGenericList.IndexOf(psc)
-                        pscGenericList(idx).Id = idx
-                    End If
+                            Dim idx As Integer = pscGenericList.IndexOf(psc)
+                            pscGenericList(idx).Id = idx
+                        End If
 
-                End Using
+                    End Using
+                Catch ex As Exception
+                End Try
             Next
         Catch ex As System.UnauthorizedAccessException
             Return Nothing

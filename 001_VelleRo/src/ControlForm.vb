@@ -428,7 +428,7 @@ Public Class ControlForm
         Dim chItem As ToolStripMenuItem = CType(chMenuitems.DropDownItems(pc.PscId), ToolStripMenuItem)
         ' Both grouped channels are disabled in the Channels menu so neither can be toggled on its
         ' own while in the group.
-        chItem.DropDownItems(pcc.ChannelId).Enabled = False
+        CType(chMenuitems.DropDownItems(pcc.PscId), ToolStripMenuItem).DropDownItems(pcc.ChannelId).Enabled = False
         chItem.DropDownItems(pc.ChannelId).Enabled = False
 
         Project1.OnUpdateProject(Psc, channelControls)
@@ -447,7 +447,7 @@ Public Class ControlForm
             ' When the last child has left, the group is swapped for a plain channel carrying over
             ' every setting of the group.
             If CType(pc, PeerChannel).ChildChannels.Count = 0 Then
-                Dim newpc As PscChannel = Psc(e.ChannelObject.PscId).CreateNewChannel(pc.ChannelId)
+                Dim newpc As PscChannel = Psc(pc.PscId).CreateNewChannel(pc.ChannelId)
                 newpc.Max = pc.Max
                 newpc.Min = pc.Min
                 newpc.Position = pc.Position
@@ -478,10 +478,11 @@ Public Class ControlForm
 
         'remove links to channel menu items
         Dim chMenuitems As ToolStripMenuItem = Me.ChannelsToolStripMenuItem
-        Dim chItem As ToolStripMenuItem = CType(chMenuitems.DropDownItems(0), ToolStripMenuItem)
+        Dim chItem As ToolStripMenuItem = CType(chMenuitems.DropDownItems(e.ChannelObject.PscId), ToolStripMenuItem)
         ' The released channel can be picked on its own again; the sender's entry stays disabled
         ' while it is still a group.
         chItem.DropDownItems(e.ChannelObject.ChannelId).Enabled = True
+        chItem = CType(chMenuitems.DropDownItems(pc.PscId), ToolStripMenuItem)
         If pcc.DataSource.GetType.Name = "PeerChannel" Then
             chItem.DropDownItems(pc.ChannelId).Enabled = False
         Else
@@ -558,7 +559,12 @@ Public Class ControlForm
 
     Private Sub Add_Click(ByVal sender As Object, ByVal e As EventArgs) Handles AddButton.Click
         Dim cc As New List(Of PscChannel)
-        ' An empty box counts as 1; non-numeric text makes CInt throw here.
+        ' An empty box counts as 1; any other text must be numeric.
+        If txtSequenceDelay.Text <> "" AndAlso Not IsNumeric(txtSequenceDelay.Text) Then
+            MessageBox.Show("Enter a delay!")
+            txtSequenceDelay.Focus()
+            Return
+        End If
         Dim dSec As Integer = CInt(IIf(txtSequenceDelay.Text = "", 1, txtSequenceDelay.Text))
         Dim changed As Boolean = False
         For Each c As PscChannelControl In channelControls
@@ -576,6 +582,11 @@ Public Class ControlForm
     End Sub
 
     Private Sub Update_Click(ByVal sender As Object, ByVal e As EventArgs) Handles UpdateButton.Click
+        If txtSequenceDelay.Text <> "" AndAlso Not IsNumeric(txtSequenceDelay.Text) Then
+            MessageBox.Show("Enter a delay!")
+            txtSequenceDelay.Focus()
+            Return
+        End If
         Dim dSec As Integer = CInt(IIf(txtSequenceDelay.Text = "", 1, txtSequenceDelay.Text))
         Try
             Dim cc As List(Of PscChannel) = GetPscChannelsFromControls()
@@ -617,7 +628,8 @@ Public Class ControlForm
             ' This quarter turn is undone by the 270 degree turn in RunWorkerCompleted; the two
             ' must stay paired or the icon ends up rotated.
             RunButton.Image.RotateFlip(System.Drawing.RotateFlipType.Rotate90FlipNone)
-            BackgroundWorker1.RunWorkerAsync()
+            ' The worker gets the selection and the controls as they are now, read on this thread.
+            BackgroundWorker1.RunWorkerAsync(New Object() {txtSequenceSelector.Text, channelControls.ToArray()})
         Catch ax As ArgumentOutOfRangeException
             MessageBox.Show("Sequence / Project mismatch.")
         Catch ex As Exception
@@ -676,6 +688,7 @@ Public Class ControlForm
                     AddPscBaudToPscMenuItems(Psc)
                 End If
             Catch ue As UnauthorizedAccessException
+                MessageBox.Show("Unexpected Serial port disconnection")
             Catch ex As Exception
                 MessageBox.Show("Error finding PSC")
             End Try
@@ -694,6 +707,11 @@ Public Class ControlForm
             pcc.Dispose()
         Next
         channelControls.Clear()
+        ' The boards' channels and the Channels menu checks go with the controls.
+        For Each p As ParallaxServoController In Psc
+            p.Channel.Clear()
+        Next
+        AddPscToChannelMenuItems(Psc)
 
         ' Files default to a folder under the user's application data named after company and
         ' product; CreateDirectory does nothing if it already exists.
@@ -760,13 +778,13 @@ Public Class ControlForm
     End Sub
 
     Private Sub BackgroundWorker1_DoWork(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles BackgroundWorker1.DoWork
-        Dim recordNum As String = CStr(IIf(txtSequenceSelector.Text.Length > 0, txtSequenceSelector.Text, String.Empty))
+        Dim recordNum As String = CStr(IIf(e.Argument(0).Length > 0, e.Argument(0), String.Empty))
         Dim pcc As New List(Of PscChannel)
         Dim worker As System.ComponentModel.BackgroundWorker = CType(sender, System.ComponentModel.BackgroundWorker)
         Try
             ' The channel list is captured once; controls added during the run are not included
             ' until the next run.
-            For Each c As PscChannelControl In channelControls
+            For Each c As PscChannelControl In e.Argument(1)
                 pcc.Add(c.DataSource)
             Next
             While BackgroundWorker1.CancellationPending <> True
@@ -920,10 +938,10 @@ Public Class ControlForm
 
             Dim xIndex As String = CType(x, ToolStripMenuItem).Name
             Dim yIndex As String = CType(y, ToolStripMenuItem).Name
-            ' The sort key joins the board id and channel digits, e.g. "PSC_1_Channel_3" gives
-            ' "13", compared as 13.
-            xIndex = xIndex.Split("_"c)(1) & xIndex.Split("_"c)(3)
-            yIndex = yIndex.Split("_"c)(1) & yIndex.Split("_"c)(3)
+            ' A board has 32 channels, so the sort key board * 32 + channel orders by board and
+            ' then by channel: "PSC_1_Channel_3" gives 35.
+            xIndex = CInt(xIndex.Split("_"c)(1)) * 32 + CInt(xIndex.Split("_"c)(3))
+            yIndex = CInt(yIndex.Split("_"c)(1)) * 32 + CInt(yIndex.Split("_"c)(3))
             Return CType(xIndex, Integer) - CType(yIndex, Integer)
         End Function
     End Class

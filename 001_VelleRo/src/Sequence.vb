@@ -32,7 +32,7 @@ Partial Class Sequence
 
         OnSequenceChanged(EventArgs.Empty)
         OnSortGrid(EventArgs.Empty)
-
+        Return record
     End Function
 
     ' 2 Methods to executing sequences.
@@ -266,7 +266,7 @@ Partial Class Sequence
             index += 1
         Next
         OnSortGrid(EventArgs.Empty)
-        Return Nothing
+        Return True
     End Function
 
     Public Function Delete(ByVal RecordNumber As Integer) As Boolean
@@ -280,6 +280,9 @@ Partial Class Sequence
             rw.Delete()
         Next
         pr.Delete()
+        ' Rows read from a file are only marked deleted until the change is accepted, and would
+        ' keep their place in Rows and Count.
+        AcceptChanges()
         OnSequenceChanged(EventArgs.Empty)
         OnSortGrid(EventArgs.Empty)
 
@@ -323,7 +326,7 @@ Partial Class Sequence
 
 #Region "File IO"
     Public Sub WriteToFile(ByVal fileName As String)
-        ' Writes the schema inline so LoadXmlData can read the file back with ReadSchema.
+        ' Writes the schema inline. LoadXmlData reads the rows into the set's own tables.
         WriteXml(fileName, XmlWriteMode.WriteSchema)
     End Sub
 
@@ -332,7 +335,7 @@ Partial Class Sequence
             ' ReadXml adds to the existing rows, so the set is cleared first.
             Clear()
         End If
-        ReadXml(fileName, XmlReadMode.ReadSchema)
+        ReadXml(fileName, XmlReadMode.IgnoreSchema)
         OnSequenceChanged(EventArgs.Empty)
 
     End Sub
@@ -411,6 +414,7 @@ pci.Delay)
             ArmPositions.Reset()
             JointPositions.Clear()
             JointPositions.Reset()
+            MyBase.Reset()
             Me.EnforceConstraints = True
             Me.SchemaSerializationMode = SchemaSerializationMode.IncludeSchema
             Me.tableArmPositions = New ArmPositionsDataTable()

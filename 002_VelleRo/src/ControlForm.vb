@@ -458,7 +458,7 @@ Public Class ControlForm
     ' channel items 0 to 31 in order, as AddPscToChannelMenuItems and AddChannelMenuItems build
     ' them. PscId and ChannelId therefore double as indexes.
     Dim pscNum As ToolStripMenuItem = DirectCast(pscItem.DropDownItems(sourceChannel.PscId), ToolStripMenuItem)
-    channelItem = DirectCast(pscNum.DropDownItems(ch.ChannelId), ToolStripMenuItem)
+    channelItem = DirectCast(DirectCast(pscItem.DropDownItems(ch.PscId), ToolStripMenuItem).DropDownItems(ch.ChannelId), ToolStripMenuItem)
     ' Both the absorbed channel and the group's own channel are disabled in the Channels menu, so
     ' neither can be toggled alone while grouped.
     channelItem.Enabled = False
@@ -484,7 +484,7 @@ Public Class ControlForm
       ' again as it is.
       If DirectCast(chn, PeerChannel).ChildChannels.Count = 0 Then
         Dim newChn As PscChannel
-        newChn = CType(Psc(e.ChannelObject.PscId).CreateNewChannel(chn.ChannelId), PscChannel)
+        newChn = CType(Psc(chn.PscId).CreateNewChannel(chn.ChannelId), PscChannel)
         newChn.Max = chn.Max
         newChn.Min = chn.Min
         newChn.Position = chn.Position
@@ -520,9 +520,10 @@ Public Class ControlForm
 
     'disable menu items
     Dim pscItem As ToolStripMenuItem = Me.ChannelsToolStripMenuItem
-    Dim pscNum As ToolStripMenuItem = DirectCast(pscItem.DropDownItems(0), ToolStripMenuItem)
+    Dim pscNum As ToolStripMenuItem = DirectCast(pscItem.DropDownItems(e.ChannelObject.PscId), ToolStripMenuItem)
     Dim channelItem As ToolStripMenuItem = DirectCast(pscNum.DropDownItems(e.ChannelObject.ChannelId), ToolStripMenuItem)
     channelItem.Enabled = True
+    pscNum = DirectCast(pscItem.DropDownItems(chn.PscId), ToolStripMenuItem)
 
     If senderControl.DataSource.GetType().Name() = "PeerChannel" Then
       ' disable peer objects pacontrol item
@@ -606,6 +607,11 @@ Public Class ControlForm
   Private Sub Add_Click(ByVal sender As Object, ByVal e As EventArgs) Handles AddButton.Click
     Dim channelList As New List(Of PscChannel)
     ' Empty text gives a delay of 1. Any other text is converted implicitly and must be numeric.
+    If txtSequenceDelay.Text <> "" AndAlso Not IsNumeric(txtSequenceDelay.Text) Then
+      MessageBox.Show("Enter a delay!")
+      txtSequenceDelay.Focus()
+      Return
+    End If
     Dim sequenceDelay As Integer = IIf(txtSequenceDelay.Text = "", 1, txtSequenceDelay.Text)
 
     'check for changes
@@ -628,6 +634,11 @@ Public Class ControlForm
 
   Private Sub Update_Click(ByVal sender As Object, ByVal e As EventArgs) Handles UpdateButton.Click
 
+    If txtSequenceDelay.Text <> "" AndAlso Not IsNumeric(txtSequenceDelay.Text) Then
+      MessageBox.Show("Enter a delay!")
+      txtSequenceDelay.Focus()
+      Return
+    End If
     Dim sequenceDelay As Integer = IIf(txtSequenceDelay.Text = "", 1, txtSequenceDelay.Text)
 
     'check for changes
@@ -665,7 +676,8 @@ Public Class ControlForm
         ' run once per start, or the icon stays rotated. A click while the worker is running only
         ' requests cancellation.
         RunButton.Image.RotateFlip(RotateFlipType.Rotate90FlipNone)
-        BackgroundWorker1.RunWorkerAsync()
+        ' The worker gets the selection and the controls as they are now, read on this thread.
+        BackgroundWorker1.RunWorkerAsync(New Object() {txtSequenceSelector.Text, channelControls.ToArray()})
       End If
     Catch ex As ArgumentOutOfRangeException
       MessageBox.Show("Sequence / Project mismatch.")
@@ -738,7 +750,7 @@ Public Class ControlForm
         End If
 
       Catch ex As UnauthorizedAccessException
-
+        MessageBox.Show("Unexpected Serial port disconnection")
       Catch ex As Exception
         MessageBox.Show("Error finding PSC")
       End Try
@@ -765,6 +777,11 @@ Public Class ControlForm
       chn.Dispose()
     Next
     channelControls.Clear()
+    ' The boards' channels and the Channels menu checks go with the controls.
+    For Each controller As ParallaxServoController In Psc
+      controller.Channel.Clear()
+    Next
+    AddPscToChannelMenuItems(Psc)
 
     'get user app defaulted folder path
     Dim path As String = System.IO.Path.Combine(System.Environment.GetFolderPath(System.Environment.SpecialFolder.ApplicationData), Application.CompanyName)
@@ -847,12 +864,12 @@ Public Class ControlForm
 
   Private Sub BackgroundWorker1_DoWork(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles BackgroundWorker1.DoWork
 
-    Dim selection As String = IIf(txtSequenceSelector.Text.Length > 0, txtSequenceSelector.Text, String.Empty)
+    Dim selection As String = IIf(e.Argument(0).Length > 0, e.Argument(0), String.Empty)
     Dim channels As New List(Of PscChannel)
     Dim worker As System.ComponentModel.BackgroundWorker = CType(sender, System.ComponentModel.BackgroundWorker)
 
     Try
-      For Each chnCtrl As PscChannelControl In channelControls
+      For Each chnCtrl As PscChannelControl In e.Argument(1)
         channels.Add(chnCtrl.DataSource)
       Next
 
@@ -1002,13 +1019,14 @@ Public Class ControlForm
       Dim yString As String = CType(y, ToolStripMenuItem).Name
 
       Dim xArray As String() = xString.Split("_"c)
-      xString = xArray(1) & xArray(3)
+      xString = CInt(xArray(1)) * 32 + CInt(xArray(3))
 
       Dim yArray As String() = yString.Split("_"c)
-      yString = yArray(1) & yArray(3)
+      yString = CInt(yArray(1)) * 32 + CInt(yArray(3))
 
-      ' The ids are joined as digits before the numeric compare, so "PSC_1_Channel_3" gives "13",
-      ' which is 13. Both names must hold numbers at positions 1 and 3, or CInt throws.
+      ' A board has 32 channels, so board * 32 + channel orders by board and then by channel:
+      ' "PSC_1_Channel_3" gives 35. Both names must hold numbers at positions 1 and 3, or CInt
+      ' throws.
       Return CInt(xString) - CInt(yString)
     End Function
   End Class

@@ -255,8 +255,8 @@ Partial Public Class Project
 			Me.Clear()
 		End If
 
-		' read the data and schema into a Project object
-		Me.ReadXml(fileLocation, System.Data.XmlReadMode.ReadSchema)
+		' read the data into the Project's own tables; the file's schema describes the same tables
+		Me.ReadXml(fileLocation, System.Data.XmlReadMode.IgnoreSchema)
 
 		' Raise the Loadc Project Event
 		OnLoadProject(EventArgs.Empty)

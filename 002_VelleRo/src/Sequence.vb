@@ -18,11 +18,11 @@ Partial Class Sequence
   ''' <remarks></remarks>
   Public Overloads Function Add(ByVal Delay As Int32, _
                                ByVal ch As List(Of BuisnessLogicLayer.PscChannel)) As Integer
-    Dim index As Integer
+    Dim index, sequenceid As Integer
     Try
       ' Delay becomes the arm position's pause. Each channel's own Delay is stored as its joint
       ' row's pause.
-      Dim sequenceid As Integer = NewArmPostion(Delay)
+      sequenceid = NewArmPostion(Delay)
       index = 0
       For Each channel As BuisnessLogicLayer.PscChannel In ch
         NewJointPosition(sequenceid, index, channel)
@@ -36,6 +36,7 @@ Partial Class Sequence
     ' The events are raised only when every joint position was added.
     OnSequenceChanged(EventArgs.Empty)
     OnSortGrid(EventArgs.Empty)
+    Return sequenceid
   End Function
   ''' <summary>
   ''' Execute the sequence with the specified delay and movement delay
@@ -287,6 +288,7 @@ Partial Class Sequence
     Next
     ' Only SortGrid is raised here, not SequenceChanged.
     OnSortGrid(EventArgs.Empty)
+    Return True
 
   End Function
 
@@ -312,6 +314,9 @@ Partial Class Sequence
     Next
     'delete the arm position
     ArmPositionRow.Delete()
+    ' Rows read from a file are only marked deleted until the change is accepted, and would keep
+    ' their place in Rows and Count.
+    AcceptChanges()
     ' The events fire only after both the joint rows and the arm row are gone.
     OnSequenceChanged(EventArgs.Empty)
     OnSortGrid(EventArgs.Empty)
@@ -358,7 +363,7 @@ Partial Class Sequence
   ''' <param name="FileName"></param>
   ''' <remarks></remarks>
   Public Sub WriteToFile(ByVal fileName As String)
-    ' The schema is written into the file so that LoadXmlData can read it back with ReadSchema.
+    ' The schema is written into the file. LoadXmlData reads the rows into the set's own tables.
     WriteXml(fileName, XmlWriteMode.WriteSchema)
   End Sub
 
@@ -373,7 +378,7 @@ Partial Class Sequence
       ' merged in.
       Clear()
     End If
-    ReadXml(fileName, XmlReadMode.ReadSchema)
+    ReadXml(fileName, XmlReadMode.IgnoreSchema)
     OnSequenceChanged(EventArgs.Empty)
   End Sub
 
@@ -470,6 +475,7 @@ Partial Class Sequence
       ArmPositions.Reset()
       JointPositions.Clear()
       JointPositions.Reset()
+      MyBase.Reset()
 
       Me.EnforceConstraints = True
       Me.SchemaSerializationMode = SchemaSerializationMode.IncludeSchema

@@ -8,9 +8,7 @@ Public Class ProjectJobTests
         Dim form As ControlForm = StartProgram()
         Try
             Dim alone As PscChannelControl = OpenChannel(form, 0, 3)
-            Dim leader As PscChannelControl = OpenChannel(form, 0, 5)
-            OpenChannel(form, 0, 6)
-            Group(leader, "PSC_0_Channel_6")
+            Dim leader As PscChannelControl = OpenGroup(form, 0, 5, 0, 6)
             alone.Location = New Point(40, 60)
             alone.chkActive.Checked = True
             Slide(alone.Slider, 900)
@@ -25,6 +23,7 @@ Public Class ProjectJobTests
 
         form = StartProgram()
         Try
+            OpenChannel(form, 0, 2)
             Dim mark As Integer = LogLines(0).Count
             AnswerFileDialog(form.OpenFileDialog1, file, Sub() form.ProjectToolStripMenuItem.PerformClick())
             Assert.Equal("speed 38400", LogLines(0).Skip(mark).First())
@@ -40,6 +39,8 @@ Public Class ProjectJobTests
             mark = LogLines(0).Count
             controls(1).CenterToolStripMenuItem.PerformClick()
             LoggedSince(0, mark, "move 5 ramp 7 position 750", "move 6 ramp 7 position 750")
+            ' The channel opened before the project went with it, and can be opened again.
+            OpenChannel(form, 0, 2)
         Finally
             MenuItem(form.PSCToolStripMenuItem, "PSC (0)", "N2400").PerformClick()
             form.Close()

@@ -51,6 +51,15 @@ Public Class SequenceJobTests
                                              form.UpdateButton.PerformClick()
                                              form.DeleteButton.PerformClick()
                                          End Sub))
+
+            form.txtSequenceSelector.Text = "1"
+            form.txtSequenceDelay.Text = "abc"
+            Assert.Equal({"Enter a delay!", "Enter a delay!"},
+                         MessageBoxTexts(Sub()
+                                             form.AddButton.PerformClick()
+                                             form.UpdateButton.PerformClick()
+                                         End Sub))
+            Assert.Equal({"1:8@600"}, Recorded(form))
         Finally
             form.Close()
         End Try
@@ -117,9 +126,7 @@ Public Class SequenceJobTests
     Public Sub ExportToStamp_WritesTheSelectedPositions_WithGroupChildrenAndPauses()
         Dim form As ControlForm = StartProgram()
         Try
-            Dim leader As PscChannelControl = OpenChannel(form, 0, 3)
-            OpenChannel(form, 0, 5)
-            Group(leader, "PSC_0_Channel_5")
+            Dim leader As PscChannelControl = OpenGroup(form, 0, 3, 0, 5)
             Dim sheet As ChannelPropertySheet = OpenSheet(leader)
             sheet.txtChildOffset.Text = "100"
             Raise(sheet.txtChildOffset, "OnLostFocus", EventArgs.Empty)
@@ -144,6 +151,8 @@ Public Class SequenceJobTests
                 vbTab & vbTab & vbTab & vbTab & vbTab & vbTab & "$FE,$2C,$01,$FF,$FF," & vbCrLf &
                 vbTab & vbTab & vbTab & vbTab & vbTab & vbTab & "$FF"
             Assert.Contains("'ch, rp, lp, hp, dy " & Environment.NewLine & table & Environment.NewLine, text)
+            ' A pause row only pauses: the move stands in the ELSE of its IF.
+            Assert.Matches("IF buff\(0\) = \$FE THEN\s+GOSUB GroupWait\s+ELSE\s+' Write servo postion to PSC\s+GOSUB Write_PSC\s+ENDIF", text)
         Finally
             form.Close()
         End Try

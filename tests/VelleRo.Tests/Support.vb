@@ -69,6 +69,14 @@ Friend Module Support
         Return Application.OpenForms.OfType(Of ChannelPropertySheet)().Single()
     End Function
 
+    ''' <summary>Opens two channels and groups the second into the first's control, which it returns.</summary>
+    Function OpenGroup(ByVal form As ControlForm, ByVal board As Integer, ByVal channel As Integer, ByVal childBoard As Integer, ByVal child As Integer) As PscChannelControl
+        Dim leader As PscChannelControl = OpenChannel(form, board, channel)
+        OpenChannel(form, childBoard, child)
+        Group(leader, "PSC_" & childBoard & "_Channel_" & child)
+        Return leader
+    End Function
+
     ''' <summary>Checks or unchecks an item of the control's group drop-down, such as "PSC_0_Channel_5".</summary>
     Sub Group(ByVal control As PscChannelControl, ByVal itemName As String)
         control.tsdbGroup.DropDownItems.OfType(Of ToolStripMenuItem)().Single(Function(i) i.Name = itemName).PerformClick()

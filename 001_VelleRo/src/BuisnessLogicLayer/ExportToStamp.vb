@@ -50,7 +50,7 @@ Public Class ExportToStamp
 
             ' Runs even when a write throws; the exception still reaches the caller, so "Done"
             ' means every part was written.
-            fw.Close()
+            If fw IsNot Nothing Then fw.Close()
 
         End Try
 
@@ -111,7 +111,7 @@ Public Class ExportToStamp
         With fileStream
 
             ' The terminator row holds the single byte $FF, which Main checks in buff(0).
-            .WriteLine(_eepromTable & String.Format("{0}{0}{0}{0}{0}{0}$FF", vbTab))
+            .WriteLine(If(String.IsNullOrEmpty(_eepromTable), "Start DATA", _eepromTable) & String.Format("{0}{0}{0}{0}{0}{0}$FF", vbTab))
             .WriteLine()
 
         End With
@@ -148,10 +148,11 @@ Public Class ExportToStamp
             .WriteLine()
             .WriteLine("  IF buff(0) = $FE THEN ")
             .WriteLine("    GOSUB GroupWait")
-            .WriteLine("  ENDIF ")
+            .WriteLine("  ELSE ")
             .WriteLine()
             .WriteLine("  ' Write servo postion to PSC")
             .WriteLine("  GOSUB Write_PSC")
+            .WriteLine("  ENDIF ")
             .WriteLine()
             .WriteLine("  'Increment pointer")
             .WriteLine("  ptrEEPROM = ptrEEPROM + Columns ")
@@ -315,11 +316,11 @@ Public Class ExportToStamp
 
     ''' <summary>
     ''' Row layout is $FE, delay low, delay high, then $FF,$FF filler to keep five columns. A delay
-    ''' of 1000 gives $E8,$03.
+    ''' of 1000 gives $E8,$03. As the first row it carries the "Start DATA" label.
     ''' </summary>
     Public Sub AddEepromRow(ByVal groupDelay As Integer)
 
-        _eepromTable = _eepromTable & _
+        _eepromTable = If(String.IsNullOrEmpty(_eepromTable), "Start DATA", _eepromTable) & _
                String.Format("{0}{0}{0}{0}{0}{0}${1},${2},${3},${4},${5},{6}", _
                              vbTab, _
                              "FE", _

@@ -47,7 +47,7 @@ Public Class ExportToStamp
             fw = WriteBody(fw)
 
         Finally
-            fw.Close()
+            If fw IsNot Nothing Then fw.Close()
         End Try
         Return "Done"
     End Function
@@ -104,8 +104,9 @@ Public Class ExportToStamp
     Private Function WriteEeprom(ByVal fileStream As StreamWriter) As StreamWriter
         With fileStream
             ' Closing row holding only $FF. Main stops on a first byte of $FF, so the bytes read
-            ' after it are ignored. With no rows added, this is the only row written.
-            .WriteLine(Me._eepromTable & String.Format("{0}{0}{0}{0}{0}{0}$FF", vbTab))
+            ' after it are ignored. With no rows added, this is the only row written, under the
+            ' Start label.
+            .WriteLine(If(String.IsNullOrEmpty(Me._eepromTable), "Start DATA", Me._eepromTable) & String.Format("{0}{0}{0}{0}{0}{0}$FF", vbTab))
             .WriteLine()
         End With
         Return fileStream
@@ -138,13 +139,14 @@ Public Class ExportToStamp
             .WriteLine("  'Check first byt")
             .WriteLine("  IF buff(0) = $FF THEN Repeater")
             .WriteLine()
-            ' A group row pauses for the 16-bit delay held in its second and third bytes.
+            ' A group row only pauses, for the 16-bit delay held in its second and third bytes.
             .WriteLine("  IF buff(0) = $FE THEN ")
             .WriteLine("    GOSUB GroupWait")
-            .WriteLine("  ENDIF ")
+            .WriteLine("  ELSE ")
             .WriteLine()
             .WriteLine("  ' Write servo postion to PSC")
             .WriteLine("  GOSUB Write_PSC")
+            .WriteLine("  ENDIF ")
             .WriteLine()
             .WriteLine("  'Increment pointer")
             .WriteLine("  ptrEEPROM = ptrEEPROM + Columns ")
@@ -323,11 +325,11 @@ Public Class ExportToStamp
     ''' <summary>
     ''' Appends a group-delay row: the $FE marker, the delay low byte first, and $FF in the last two
     ''' columns. The masks keep both bytes in 0..255, so CByte cannot overflow here. Bits above 16
-    ''' are dropped.
+    ''' are dropped. As the first row it carries the "Start DATA" label.
     ''' </summary>
     Public Sub AddEepromRow(ByVal groupDelay As Integer)
 
-        Me._eepromTable = Me._eepromTable & String.Format("{0}{0}{0}{0}{0}{0}${1},${2},${3},${4},${5},{6}", _
+        Me._eepromTable = If(String.IsNullOrEmpty(Me._eepromTable), "Start DATA", Me._eepromTable) & String.Format("{0}{0}{0}{0}{0}{0}${1},${2},${3},${4},${5},{6}", _
                                                            vbTab, _
                                                           "FE", _
                                                           Pad0(Hex(CByte(groupDelay And &HFF))), _

@@ -47,7 +47,8 @@ Public Class ChannelPropertySheet
         'bind data to controls
         lblChannel.Text = "Channel " & ICh.ChannelId
         txtMax.Text = ICh.Max
-        txtPosition.Text = ICh.Position
+        ' The position is shown through the same Inverse mapping as in ICh_PositionChanged.
+        txtPosition.Text = IIf(ICh.Inverse, BuisnessLogicLayer.Globals.Inverse(ICh.Max, ICh.Min, ICh.Position), ICh.Position)
         txtMin.Text = ICh.Min
         txtRamp.Text = ICh.Ramp
         chkInverse.Checked = ICh.Inverse
@@ -58,7 +59,7 @@ Public Class ChannelPropertySheet
         ' With Max 2000 and Min 1000 this gives 1000 / 3 = 333.33, which rounds to 333.
         Slider.TickFrequency = CInt((ICh.Max - ICh.Min) / 3)
 
-        Slider.Value = ICh.Position
+        Slider.Value = CInt(txtPosition.Text)
         lblInfo.Text = ""
     End Sub
     Private Sub BindChildCombo(ByVal parentChannel As BuisnessLogicLayer.PeerChannel)
@@ -99,7 +100,7 @@ Public Class ChannelPropertySheet
     End Function
     Private Sub Slider_Scroll(ByVal sender As Object, ByVal e As System.EventArgs) Handles Slider.Scroll
         ICh.Position = CType(sender, TrackBar).Value
-        txtPosition.Text = ICh.Position
+        txtPosition.Text = CType(sender, TrackBar).Value
         ' Update repaints now, so the box follows the slider while it is being dragged.
         txtPosition.Update()
         lblChildPosition.Update()
@@ -122,11 +123,11 @@ Public Class ChannelPropertySheet
     End Sub
     Private Sub txtPosition_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtPosition.LostFocus
         Dim txt As Object = CType(sender, TextBox)
-        ' Text that is not a whole number makes CInt throw.
-        Dim n As Object = CInt(txt.text)
+        ' Text that is no number is undone like a position out of bounds.
+        Dim n As Object = txt.text
 
         'Bad things could happen out of bounds
-        If n <= Slider.Maximum And n >= Slider.Minimum Then
+        If IsNumeric(n) AndAlso (n <= Slider.Maximum And n >= Slider.Minimum) Then
             'and vice versa
             Slider.Value = n
         Else
@@ -142,7 +143,12 @@ Public Class ChannelPropertySheet
     Private Sub btnApply_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnApply.Click
         Apply()
     End Sub
-    Private Sub Apply()
+    Private Function Apply() As Boolean
+        ' Nothing is written unless Max, Min and Ramp are numbers.
+        If Not (IsNumeric(txtMax.Text) And IsNumeric(txtMin.Text) And IsNumeric(txtRamp.Text)) Then
+            lblInfo.Text = "Max, Min and Ramp must be numbers"
+            Return False
+        End If
         'update child channel - only one 
         'This makes the case for one child to one parent relationship
         If cboChannels.SelectedIndex >= 0 Then
@@ -163,10 +169,10 @@ Public Class ChannelPropertySheet
         ICh.Ramp = txtRamp.Text
         ICh.Inverse = chkInverse.Checked
         ICh.move()
-    End Sub
+        Return True
+    End Function
     Private Sub btnOk_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnOk.Click
-        Apply()
-        Me.Close()
+        If Apply() Then Me.Close()
 
     End Sub
 
@@ -244,6 +250,11 @@ Public Class ChannelPropertySheet
         Dim offset As Integer
         Dim ch As BuisnessLogicLayer.PeerChannel
 
+        ' Text that is no number is undone and leaves the offset as it is.
+        If Not IsNumeric(CType(sender, TextBox).Text) Then
+            CType(sender, TextBox).Undo()
+            Exit Sub
+        End If
         offset = CInt(CType(sender, TextBox).Text)
         ch = GetChildDataSource(prChannel)
         'update position if it changed
@@ -254,7 +265,7 @@ Public Class ChannelPropertySheet
             newoffset = offset - ch.Offset
             'use temp variabl so other events don't update class
             With ch
-                .Position = .Position + newoffset
+                .Position = IIf(.Inverse, BuisnessLogicLayer.Globals.Inverse(.Max, .Min, .Position), .Position) + newoffset
             End With
 
         End If
@@ -263,6 +274,17 @@ Public Class ChannelPropertySheet
         ch.Offset = offset
 
 
+    End Sub
+
+    Private Sub ChannelPropertySheet_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
+        ' The channels outlive the sheet, so its handlers are taken off them.
+        If prChannel IsNot Nothing Then
+            For Each ch As BuisnessLogicLayer.PeerChannel In prChannel.ChildChannels
+                RemoveHandler ch.PositionChanged, AddressOf ChildPositionChangedHandler
+                RemoveHandler ch.OffsetChanged, AddressOf OffsetChangedHandler
+            Next
+        End If
+        ICh = Nothing
     End Sub
 
     Private Sub ChildPositionChangedHandler(ByVal sender As Object, ByVal e As System.EventArgs)

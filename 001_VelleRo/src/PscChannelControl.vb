@@ -83,7 +83,7 @@ Public Class PscChannelControl
         End Select
         tslChannelNum.Text = Me.ICh.PscId & "/" & Me.ICh.ChannelId.ToString
 
-        ' Shows the stored position as is, without the Inverse mapping the change handlers apply.
+        ' Shows the position through the same Inverse mapping as the change handlers.
         UpdateUI()
         CancelUpdateEvent = False
     End Sub
@@ -91,9 +91,10 @@ Public Class PscChannelControl
 
     Private Sub UpdateUI()
         'update UI with new data source values
-        SetPosition(Me.ICh.Position)
+        Dim position As Integer = IIf(ICh.Inverse, VelleRo.BuisnessLogicLayer.Inverse(ICh.Max, ICh.Min, ICh.Position), ICh.Position)
+        SetPosition(position)
 
-        SetSlider(Me.ICh.Position)
+        SetSlider(position)
 
         SetRamp(Me.ICh.Ramp)
 
@@ -262,10 +263,11 @@ Public Class PscChannelControl
     End Sub
 
     ''' <summary>
-    ''' The text is converted implicitly to the property's type, so non-numeric input throws here.
+    ''' The text is converted implicitly to the property's type; text that is no number puts the
+    ''' channel's values back in the boxes.
     ''' </summary>
     Private Sub PostionTextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtPosition.LostFocus
-        ICh.Position = CType(sender, TextBox).Text
+        If IsNumeric(CType(sender, TextBox).Text) Then ICh.Position = CType(sender, TextBox).Text Else UpdateUI()
     End Sub
     Private Sub txtRamp_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtRamp.KeyDown
         If e.KeyCode = Keys.Enter Then
@@ -277,7 +279,7 @@ Public Class PscChannelControl
         End If
     End Sub
     Private Sub RampChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtRamp.LostFocus
-        ICh.Ramp = CType(sender, TextBox).Text
+        If IsNumeric(CType(sender, TextBox).Text) Then ICh.Ramp = CType(sender, TextBox).Text Else UpdateUI()
     End Sub
 
 
@@ -292,7 +294,7 @@ Public Class PscChannelControl
     End Sub
 
     Private Sub DelayChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtDelay.LostFocus
-        ICh.Delay = CType(sender, TextBox).Text
+        If IsNumeric(CType(sender, TextBox).Text) Then ICh.Delay = CType(sender, TextBox).Text Else UpdateUI()
     End Sub
 
     Private Sub tsbProperties_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsbProperties.Click
@@ -329,7 +331,7 @@ Public Class PscChannelControl
         Dim list As New List(Of String)
         Dim grpString As String = Nothing
 
-        If Me.DataSource.GetType.Name = "PeerChannel" Then
+        If Me.DataSource IsNot Nothing AndAlso Me.DataSource.GetType.Name = "PeerChannel" Then
             Dim grpCh As BuisnessLogicLayer.PeerChannel = Me.DataSource
             Dim childCh As BuisnessLogicLayer.PeerChannel
             For Each childCh In Me.prChannel.ChildChannels
@@ -341,8 +343,9 @@ Public Class PscChannelControl
             For Each item In list
                 grpString = grpString & item.ToString & ","
             Next
-            ' Drops the trailing comma, so "1/2,1/3," becomes "1/2,1/3".
-            Me.lblGroup.Text = Mid(grpString, 1, grpString.Length - 1) 'Remove , at end
+            ' Drops the trailing comma, so "1/2,1/3," becomes "1/2,1/3"; a group with no children
+            ' has no text.
+            Me.lblGroup.Text = If(grpString Is Nothing, String.Empty, Mid(grpString, 1, grpString.Length - 1)) 'Remove , at end
         Else
             Me.lblGroup.Text = String.Empty
         End If

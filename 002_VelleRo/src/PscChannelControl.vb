@@ -108,8 +108,10 @@ Public Class PscChannelControl
     End Sub
 
     Private Sub UpdateUI()
-        SetPosition(ICh.Position)
-        SetSlider(ICh.Position)
+        ' Shown through the same Inverse mapping as in ICh_PositionChanged.
+        Dim position As Integer = IIf(ICh.Inverse, Globals.Inverse(ICh.Max, ICh.Min, ICh.Position), ICh.Position)
+        SetPosition(position)
+        SetSlider(position)
         SetRamp(ICh.Ramp)
         SetDelay(ICh.Delay)
     End Sub
@@ -295,7 +297,7 @@ Public Class PscChannelControl
     End Sub
 
     Private Sub PostionTextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtPosition.LostFocus
-        ICh.Position = DirectCast(sender, TextBox).Text
+        If IsNumeric(DirectCast(sender, TextBox).Text) Then ICh.Position = DirectCast(sender, TextBox).Text Else UpdateUI()
     End Sub
 
     Private Sub txtRamp_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtRamp.KeyDown
@@ -308,7 +310,7 @@ Public Class PscChannelControl
     End Sub
 
     Private Sub RampChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtRamp.LostFocus
-        ICh.Ramp = DirectCast(sender, TextBox).Text
+        If IsNumeric(DirectCast(sender, TextBox).Text) Then ICh.Ramp = DirectCast(sender, TextBox).Text Else UpdateUI()
     End Sub
 
     Private Sub txtDelay_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtDelay.KeyDown
@@ -322,7 +324,7 @@ Public Class PscChannelControl
     End Sub
 
     Private Sub DelayChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtDelay.LostFocus
-        ICh.Delay = DirectCast(sender, TextBox).Text
+        If IsNumeric(DirectCast(sender, TextBox).Text) Then ICh.Delay = DirectCast(sender, TextBox).Text Else UpdateUI()
 
     End Sub
 
@@ -374,7 +376,7 @@ Public Class PscChannelControl
         Dim PeerChannel As PeerChannel
         Dim PeerChannels As PeerChannel
         Dim lblText As String = Nothing
-        If DataSource.GetType().Name = "PeerChannel" Then
+        If DataSource IsNot Nothing AndAlso DataSource.GetType().Name = "PeerChannel" Then
             PeerChannels = DataSource
             For Each PeerChannel In prChannel.ChildChannels
 
@@ -388,8 +390,9 @@ Public Class PscChannelControl
                 lblText = lblText & str.ToString & ","
             Next
 
-            ' Mid drops the trailing comma, e.g. "1/3,1/5," becomes "1/3,1/5".
-            lblGroup.Text = Mid(lblText, 1, lblText.Length - 1)
+            ' Mid drops the trailing comma, e.g. "1/3,1/5," becomes "1/3,1/5". A group with no
+            ' children has no text.
+            lblGroup.Text = If(lblText Is Nothing, String.Empty, Mid(lblText, 1, lblText.Length - 1))
 
         Else
             lblGroup.Text = String.Empty

@@ -51,9 +51,7 @@ Public Class ChannelJobTests
     Public Sub Group_MovesTheChildAtItsOffset_AndUngroupGivesItsControlBack()
         Dim form As ControlForm = StartProgram()
         Try
-            Dim leader As PscChannelControl = OpenChannel(form, 0, 3)
-            OpenChannel(form, 0, 5)
-            Group(leader, "PSC_0_Channel_5")
+            Dim leader As PscChannelControl = OpenGroup(form, 0, 3, 0, 5)
             Assert.Equal({leader}, ChannelControls(form))
             Dim peer As PeerChannel = Assert.IsType(Of PeerChannel)(leader.DataSource)
             Assert.Equal({5}, peer.ChildChannels.Select(Function(c) c.ChannelId))
@@ -76,6 +74,26 @@ Public Class ChannelJobTests
             Assert.Equal(5, child.DataSource.ChannelId)
             Assert.True(MenuItem(form.ChannelsToolStripMenuItem, "PSC (0)", "Channel 5").Enabled)
             mark = LogLines(0).Count
+            leader.CenterToolStripMenuItem.PerformClick()
+            LoggedSince(0, mark, "move 3 ramp 7 position 750")
+        Finally
+            form.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub Group_AcrossBoards_DisablesAndFreesTheChildsOwnMenuItem_AndTheGroupStaysOnItsBoard()
+        Dim form As ControlForm = StartProgram()
+        Try
+            Dim leader As PscChannelControl = OpenGroup(form, 0, 3, 1, 5)
+            Assert.False(MenuItem(form.ChannelsToolStripMenuItem, "PSC (1)", "Channel 5").Enabled)
+            Assert.True(MenuItem(form.ChannelsToolStripMenuItem, "PSC (0)", "Channel 5").Enabled)
+
+            Group(leader, "PSC_1_Channel_5")
+            Assert.True(MenuItem(form.ChannelsToolStripMenuItem, "PSC (1)", "Channel 5").Enabled)
+            Assert.True(MenuItem(form.ChannelsToolStripMenuItem, "PSC (0)", "Channel 3").Enabled)
+            Assert.Equal(0, leader.DataSource.PscId)
+            Dim mark As Integer = LogLines(0).Count
             leader.CenterToolStripMenuItem.PerformClick()
             LoggedSince(0, mark, "move 3 ramp 7 position 750")
         Finally

@@ -278,7 +278,12 @@ Public Class ParallaxServoController
             connection.WriteLine(VER)
             ' Gives the board 200 ms to answer before the single Read.
             Thread.Sleep(200)
-            connection.Read(inBuffer, 0, 12)
+            ' A board that does not answer leaves the buffer empty after 500 ms.
+            connection.ReadTimeout = 500
+            Try
+                connection.Read(inBuffer, 0, 12)
+            Catch ex As TimeoutException
+            End Try
 
             If Not inBuffer(9) = Nothing Then
 
@@ -375,10 +380,8 @@ Public Class ParallaxServoController
 
         Try
 
-            ' The high byte goes through its hex text and back as a decimal number. &H03 gives 3,
-            ' so 768 + low; &H10 gives 10, so 2560 + low. A high byte with a hex letter, such as
-            ' &H0A, fails to convert and yields 0.
-            resultShort = (CLng(Hex(highbyte)) << 8) + lowbyte
+            ' High byte times 256 plus the low byte: &H03 gives 768 + low, &H10 gives 4096 + low.
+            resultShort = (CLng(highbyte) << 8) + lowbyte
             Return resultShort
 
         Catch ex As Exception

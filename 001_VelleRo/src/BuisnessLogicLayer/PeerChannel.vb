@@ -121,6 +121,8 @@ Public Class PeerChannel
                 Exit For
             End If
         Next
+        ' With no child of that id, nothing was removed.
+        If channel IsNot Nothing AndAlso channel.ChannelId <> Id Then channel = Nothing
 
         Return channel
     End Function
@@ -215,10 +217,11 @@ Public Class PeerChannel
 
     Public Sub OnOffsetChanged(ByVal e As OffsetArgs)
         ' Max and Min are set before Position so the position is clamped against the shifted
-        ' range. Each set also passes on to the children.
+        ' range. Each set also passes on to the children. An inverse channel keeps its stored
+        ' position, since e.Position holds it mirrored.
         Me.Max = e.Max
         Me.Min = e.Min
-        Me.Position = e.Position
+        Me.Position = If(Me.Inverse, Me._position, e.Position)
 
         RaiseEvent OffsetChanged(Me, e)
 

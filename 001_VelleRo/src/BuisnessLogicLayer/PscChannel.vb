@@ -163,7 +163,7 @@ Public Class PscChannel
             Return _delay
         End Get
         Set(ByVal value As Integer)
-            If _delay <> value Then
+            If _delay <> Math.Min(value, 255) Then
                 ' Only an upper bound of 255 applies. Negative values are kept, and Thread.Sleep
                 ' in OnMove throws below -1 and waits indefinitely at -1.
                 If value < 256 Then

@@ -204,8 +204,9 @@ Public Class ParallaxServoController
 
 
     ''' <summary>
-    ''' Requires an open port, or throws IOException. Reads at most 12 chars after 200 ms. Chars not
-    ''' received stay Nothing (Chr(0)), so the result is True only when at least 10 chars arrived.
+    ''' Requires an open port, or throws IOException. Reads at most 12 chars after 200 ms, waiting
+    ''' at most 500 ms for them. Chars not received stay Nothing (Chr(0)), so the result is True
+    ''' only when at least 10 chars arrived.
     ''' </summary>
     Public Function Ping() As Boolean
         If IsSerialPortOpen() Then
@@ -214,7 +215,11 @@ Public Class ParallaxServoController
             ' WriteLine adds the port's NewLine after the CR already in the command.
             connection.WriteLine(ParallaxServoController.VER)
             System.Threading.Thread.Sleep(200)
-            connection.Read(data, 0, 12)
+            connection.ReadTimeout = 500
+            Try
+                connection.Read(data, 0, 12)
+            Catch ex As TimeoutException
+            End Try
 
             If Not data(9) = Nothing Then
                 Return True
@@ -298,7 +303,7 @@ Public Class ParallaxServoController
     ''' </summary>
     Private Function Dpos(ByVal highbyte As Byte, ByVal lowbyte As Byte) As Integer
         Try
-            Return (CLng(Hex(highbyte)) << 8) + lowbyte
+            Return (CLng(highbyte) << 8) + lowbyte
         Catch ex As Exception
             Return 0
         End Try

@@ -148,7 +148,7 @@ Namespace BuisnessLogicLayer
                 Return _delay
             End Get
             Set(ByVal value As Integer)
-                If Not _delay = value Then
+                If Not _delay = Math.Min(value, 255) Then
                     ' Values of 256 or more are stored as 255.
                     If value < 256 Then
                         _delay = value
@@ -355,6 +355,8 @@ Namespace BuisnessLogicLayer
                     Exit For
                 End If
             Next
+            ' With no child of that id, nothing was removed.
+            If child IsNot Nothing AndAlso child.ChannelId <> Id Then child = Nothing
             Return child
         End Function
         ''' <summary>
@@ -430,12 +432,13 @@ Namespace BuisnessLogicLayer
         End Sub
         ''' <summary>
         ''' Max, Min and Position are assigned one at a time. Each setter raises its own events and,
-        ''' on a leader, updates its followers before OffsetChanged is raised.
+        ''' on a leader, updates its followers before OffsetChanged is raised. An inverse channel
+        ''' keeps its stored position, since e.Position holds it mirrored.
         ''' </summary>
         Sub OnOffsetChanged(ByVal e As OffsetArgs)
             Max = e.Max
             Min = e.Min
-            Position = e.Position
+            Position = If(Inverse, _position, e.Position)
             RaiseEvent OffsetChanged(Me, e)
         End Sub
         ''' <summary>

@@ -47,8 +47,6 @@ Public Class ChannelPropertySheet
         'bind data to controls
         lblChannel.Text = "Channel " & ICh.ChannelId
         txtMax.Text = ICh.Max
-        ' The position is shown through the same Inverse mapping as in ICh_PositionChanged.
-        txtPosition.Text = IIf(ICh.Inverse, BuisnessLogicLayer.Globals.Inverse(ICh.Max, ICh.Min, ICh.Position), ICh.Position)
         txtMin.Text = ICh.Min
         txtRamp.Text = ICh.Ramp
         chkInverse.Checked = ICh.Inverse
@@ -59,7 +57,9 @@ Public Class ChannelPropertySheet
         ' With Max 2000 and Min 1000 this gives 1000 / 3 = 333.33, which rounds to 333.
         Slider.TickFrequency = CInt((ICh.Max - ICh.Min) / 3)
 
-        Slider.Value = CInt(txtPosition.Text)
+        ' The box and the slider show the position as ICh_PositionChanged does, through its Inverse
+        ' mapping.
+        ICh_PositionChanged(ICh, EventArgs.Empty)
         lblInfo.Text = ""
     End Sub
     Private Sub BindChildCombo(ByVal parentChannel As BuisnessLogicLayer.PeerChannel)

@@ -91,10 +91,8 @@ Public Class PscChannelControl
 
     Private Sub UpdateUI()
         'update UI with new data source values
-        Dim position As Integer = IIf(ICh.Inverse, VelleRo.BuisnessLogicLayer.Inverse(ICh.Max, ICh.Min, ICh.Position), ICh.Position)
-        SetPosition(position)
-
-        SetSlider(position)
+        ' The position is shown as ICh_PositionChanged shows it, through its Inverse mapping.
+        ICh_PositionChanged(ICh, EventArgs.Empty)
 
         SetRamp(Me.ICh.Ramp)
 

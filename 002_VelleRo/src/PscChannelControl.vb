@@ -108,10 +108,8 @@ Public Class PscChannelControl
     End Sub
 
     Private Sub UpdateUI()
-        ' Shown through the same Inverse mapping as in ICh_PositionChanged.
-        Dim position As Integer = IIf(ICh.Inverse, Globals.Inverse(ICh.Max, ICh.Min, ICh.Position), ICh.Position)
-        SetPosition(position)
-        SetSlider(position)
+        ' The position is shown as ICh_PositionChanged shows it, through its Inverse mapping.
+        ICh_PositionChanged(ICh, EventArgs.Empty)
         SetRamp(ICh.Ramp)
         SetDelay(ICh.Delay)
     End Sub

@@ -743,7 +743,7 @@ Public Class ControlForm
         Project1.LoadXmlData(str)
     End Sub
 
-    Private Sub OpenSequnceToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OpenSequenceToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs)
         OpenSequence()
     End Sub
 

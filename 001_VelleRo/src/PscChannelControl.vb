@@ -21,12 +21,12 @@ Public Class PscChannelControl
 
     Private rec As Rectangle
 
-    Private offsetInRecangle As Drawing.Point
+    Private offsetInRectangle As Drawing.Point
 
     Dim dragBoxFromMouseDown As Rectangle
     Dim mousePositionInControl As Point
 
-    Dim ControlDragOccured As Boolean = False
+    Dim ControlDragOccurred As Boolean = False
 
     Public Sub New()
         InitializeComponent()
@@ -205,7 +205,7 @@ Public Class PscChannelControl
         End If
     End Sub
 
-    Private Sub IChnl_RampChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ICh.RampChanged
+    Private Sub ICh_RampChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ICh.RampChanged
         Dim ramp As Integer = CType(sender, BuisnessLogicLayer.IChannel).Ramp
         SetRamp(ramp)
     End Sub
@@ -264,7 +264,7 @@ Public Class PscChannelControl
     ''' The text is converted implicitly to the property's type; text that is no number puts the
     ''' channel's values back in the boxes.
     ''' </summary>
-    Private Sub PostionTextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtPosition.LostFocus
+    Private Sub PositionTextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtPosition.LostFocus
         If IsNumeric(CType(sender, TextBox).Text) Then ICh.Position = CType(sender, TextBox).Text Else UpdateUI()
     End Sub
     Private Sub txtRamp_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtRamp.KeyDown
@@ -358,7 +358,7 @@ Public Class PscChannelControl
             Try
                 'This is the start of the drag
                 'this line only works if mouse moves outside of rec
-                ControlDragOccured = True 'Set bool to true to avoid raising two events that do the same thing
+                ControlDragOccurred = True 'Set bool to true to avoid raising two events that do the same thing
                 'The event is passing the contorls new location to any listening objects 
                 OnViewLocationChange(e)
                 ControlPaint.DrawReversibleFrame(rec, SystemColors.Highlight, FrameStyle.Thick)
@@ -387,7 +387,7 @@ Public Class PscChannelControl
         'Trigger final Location change
         OnViewLocationChange(e)
         OnControlMoved(EventArgs.Empty)
-        ControlDragOccured = False 'This is the end of the movement
+        ControlDragOccurred = False 'This is the end of the movement
     End Sub
 
     Private Sub OnViewLocationChange(ByVal e As EventArgs)
@@ -433,9 +433,9 @@ Public Class PscChannelControl
     End Sub
 
     Private Sub CenterToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CenterToolStripMenuItem.Click
-        ' 750 is the midpoint of the designer range 250..1250. It is not recomputed from the
-        ' channel's Min and Max.
-        ICh.Position = 750
+        ' The default position, 750, is the midpoint of the designer range 250..1250. It is not
+        ' recomputed from the channel's Min and Max.
+        ICh.Position = BuisnessLogicLayer.DefaultValues.Position
         ICh.move()
     End Sub
 

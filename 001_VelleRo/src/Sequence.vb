@@ -19,7 +19,7 @@ Partial Class Sequence
 
         Dim record As Integer
         Try
-            record = NewArmPostion(Delay)
+            record = NewArmPosition(Delay)
             Dim index As Integer = 0
             For Each c As VelleRo.BuisnessLogicLayer.PscChannel In ch
                 NewJointPosition(record, index, c)
@@ -298,7 +298,7 @@ Partial Class Sequence
     ''' Returns the auto-incremented ArmPositionID, seeded at 1, which new joint rows use as their
     ''' parent key.
     ''' </summary>
-    Private Function NewArmPostion(ByVal pause As Integer) As Integer
+    Private Function NewArmPosition(ByVal pause As Integer) As Integer
         Dim rw As ArmPositionsRow = ArmPositions.NewArmPositionsRow
         rw.Pause = pause
         ArmPositions.Rows.Add(rw)

@@ -84,7 +84,7 @@ Public Class ChannelPropertySheet
         txtChildOffset.Text = ch.Offset
         txtChildMin.Text = ch.Min
         txtChildRamp.Text = ch.Ramp
-        chkChildInverse.Checked = CBool(CStr(ch.Inverse))
+        chkChildInverse.Checked = ch.Inverse
 
         ChildSlider.Maximum = ch.Max
         ChildSlider.Minimum = ch.Min

@@ -68,9 +68,9 @@ Public Class ControlForm
     Dim str As String = Nothing
     ' Opens every port and joins the controllers' ToString results for the status label. Nothing
     ' concatenated with a string gives the string.
-    For Each customerObj As ParallaxServoController In Psc
-      customerObj.OpenSerialPort()
-      str &= customerObj.ToString()
+    For Each controller As ParallaxServoController In Psc
+      controller.OpenSerialPort()
+      str &= controller.ToString()
     Next
     Return str
   End Function
@@ -111,9 +111,9 @@ Public Class ControlForm
       If Psc.Count() > 0 Then
         ' Only ports that are still open are closed. A port that vanished raises
         ' UnauthorizedAccessException, which is reported separately.
-        For Each customerBojectA As ParallaxServoController In Psc
-          If customerBojectA.IsSerialPortOpen() Then
-            customerBojectA.CloseSerialPort()
+        For Each controller As ParallaxServoController In Psc
+          If controller.IsSerialPortOpen() Then
+            controller.CloseSerialPort()
           End If
         Next
       End If
@@ -151,8 +151,6 @@ Public Class ControlForm
   End Sub
 #Region "PSC Channel Control Menu Items"
   Private Sub AddPscToChannelMenuItems(ByVal pscs As List(Of ParallaxServoController))
-    Dim id As Integer = 0
-
     Dim item As ToolStripMenuItem = Nothing
     ' The menu is cleared first so that rediscovery does not leave duplicate PSC entries.
     ChannelsToolStripMenuItem.DropDownItems.Clear()
@@ -169,7 +167,7 @@ Public Class ControlForm
 
   Private Sub AddChannelMenuItems(ByVal pscItem As ToolStripMenuItem)
     Dim item As ToolStripMenuItem = Nothing
-    For Id As Integer = 0 To 31
+    For Id As Integer = 0 To ParallaxServoController.NumberOfChannels.Networked - 1
       item = New ToolStripMenuItem()
       ' OnChannelMenuItemClick parses this name by position. The "_" layout must not change, and
       ' the parent name must stay "PSC_{id}".
@@ -204,8 +202,6 @@ Public Class ControlForm
   End Sub
 
   Private Sub AddPscBaudToPscMenuItems(ByVal pscs As List(Of ParallaxServoController))
-    Dim id As Integer = 0
-
     Dim item As ToolStripMenuItem = Nothing
     PSCToolStripMenuItem.DropDownItems.Clear()
     For Each controller As ParallaxServoController In pscs
@@ -457,13 +453,13 @@ Public Class ControlForm
     ' Both lookups go by position. PSC items sit in the same order as Psc, and each PSC has
     ' channel items 0 to 31 in order, as AddPscToChannelMenuItems and AddChannelMenuItems build
     ' them. PscId and ChannelId therefore double as indexes.
-    Dim pscNum As ToolStripMenuItem = DirectCast(pscItem.DropDownItems(sourceChannel.PscId), ToolStripMenuItem)
+    Dim pscMenuItem As ToolStripMenuItem = DirectCast(pscItem.DropDownItems(sourceChannel.PscId), ToolStripMenuItem)
     channelItem = DirectCast(DirectCast(pscItem.DropDownItems(ch.PscId), ToolStripMenuItem).DropDownItems(ch.ChannelId), ToolStripMenuItem)
     ' Both the absorbed channel and the group's own channel are disabled in the Channels menu, so
     ' neither can be toggled alone while grouped.
     channelItem.Enabled = False
 
-    channelItem = DirectCast(pscNum.DropDownItems(sourceChannel.ChannelId), ToolStripMenuItem)
+    channelItem = DirectCast(pscMenuItem.DropDownItems(sourceChannel.ChannelId), ToolStripMenuItem)
     channelItem.Enabled = False
 
     Me.Project1.OnUpdateProject(Psc, channelControls)
@@ -484,7 +480,7 @@ Public Class ControlForm
       ' again as it is.
       If DirectCast(chn, PeerChannel).ChildChannels.Count = 0 Then
         Dim newChn As PscChannel
-        newChn = CType(Psc(chn.PscId).CreateNewChannel(chn.ChannelId), PscChannel)
+        newChn = Psc(chn.PscId).CreateNewChannel(chn.ChannelId)
         newChn.Max = chn.Max
         newChn.Min = chn.Min
         newChn.Position = chn.Position
@@ -503,7 +499,7 @@ Public Class ControlForm
     CreateChannel(e.ChannelObject.PscId, e.Item(3), channelControl)
 
     'set channel object
-    Dim ch As PscChannel = CType(channelControl.DataSource, PscChannel)
+    Dim ch As PscChannel = channelControl.DataSource
     ch.Max = e.ChannelObject.Max
     ch.Min = e.ChannelObject.Min
     ch.Position = e.ChannelObject.Position
@@ -513,24 +509,23 @@ Public Class ControlForm
     ch.Inverse = False
     ch.Delay = e.ChannelObject.Delay
     ch.Grouped = e.ChannelObject.Grouped
-    ch = Nothing
 
     'update the menus
     Me.UpdateChannelControlGrouping()
 
     'disable menu items
     Dim pscItem As ToolStripMenuItem = Me.ChannelsToolStripMenuItem
-    Dim pscNum As ToolStripMenuItem = DirectCast(pscItem.DropDownItems(e.ChannelObject.PscId), ToolStripMenuItem)
-    Dim channelItem As ToolStripMenuItem = DirectCast(pscNum.DropDownItems(e.ChannelObject.ChannelId), ToolStripMenuItem)
+    Dim pscMenuItem As ToolStripMenuItem = DirectCast(pscItem.DropDownItems(e.ChannelObject.PscId), ToolStripMenuItem)
+    Dim channelItem As ToolStripMenuItem = DirectCast(pscMenuItem.DropDownItems(e.ChannelObject.ChannelId), ToolStripMenuItem)
     channelItem.Enabled = True
-    pscNum = DirectCast(pscItem.DropDownItems(chn.PscId), ToolStripMenuItem)
+    pscMenuItem = DirectCast(pscItem.DropDownItems(chn.PscId), ToolStripMenuItem)
 
     If senderControl.DataSource.GetType().Name() = "PeerChannel" Then
       ' disable peer objects pacontrol item
-      channelItem = DirectCast(pscNum.DropDownItems(chn.ChannelId), ToolStripMenuItem)
+      channelItem = DirectCast(pscMenuItem.DropDownItems(chn.ChannelId), ToolStripMenuItem)
       channelItem.Enabled = False
     Else
-      channelItem = DirectCast(pscNum.DropDownItems(chn.ChannelId), ToolStripMenuItem)
+      channelItem = DirectCast(pscMenuItem.DropDownItems(chn.ChannelId), ToolStripMenuItem)
       channelItem.Enabled = True
     End If
 
@@ -558,12 +553,12 @@ Public Class ControlForm
           For Each childRow As Project.PscChildChannelRow In pcRows
             ' The first child row turns the new channel into a peer group, and later rows add to
             ' it.
-            Dim peerChanel As New PscChannel(childRow.ChannelId, childRow.PscId, childRow.Max, childRow.Min, childRow.Position, childRow.Ramp, childRow.Inverse, childRow.Delay, childRow.Grouped)
+            Dim childChannel As New PscChannel(childRow.ChannelId, childRow.PscId, childRow.Max, childRow.Min, childRow.Position, childRow.Ramp, childRow.Inverse, childRow.Delay, childRow.Grouped)
             'create peer control
             If channelControl.DataSource.GetType().Name = "PeerChannel" Then
-              Psc(row.PscId).AddPeerChild(CType(channelControl.DataSource, PeerChannel), peerChanel)
+              Psc(row.PscId).AddPeerChild(CType(channelControl.DataSource, PeerChannel), childChannel)
             Else
-              channelControl.BindChannel(Psc(row.PscId).CreatePeerGroup(tmpChannel, peerChanel))
+              channelControl.BindChannel(Psc(row.PscId).CreatePeerGroup(tmpChannel, childChannel))
             End If
             pItem = DirectCast(ChannelsToolStripMenuItem.DropDownItems.Item(row.PscId), ToolStripMenuItem)
             cItem = DirectCast(pItem.DropDownItems.Item(childRow.ChannelId), ToolStripMenuItem)
@@ -821,7 +816,7 @@ Public Class ControlForm
     Me.Project1.LoadXmlData(str)
   End Sub
 
-  Private Sub OpenSequnceToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+  Private Sub OpenSequenceToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
     OpenSequence()
   End Sub
 
@@ -979,7 +974,6 @@ Public Class ControlForm
 
   Private Sub ExportToSTAMPToolStripMenuItem1_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ExportToSTAMPToolStripMenuItem1.Click
     Dim selection As String = IIf(txtSequenceSelector.Text.Length > 0, txtSequenceSelector.Text, String.Empty)
-    Dim channels As New List(Of PscChannel)
 
     Try
       ' The export is built before the save dialog, so a failing export is reported without asking
@@ -1019,10 +1013,10 @@ Public Class ControlForm
       Dim yString As String = CType(y, ToolStripMenuItem).Name
 
       Dim xArray As String() = xString.Split("_"c)
-      xString = CInt(xArray(1)) * 32 + CInt(xArray(3))
+      xString = CInt(xArray(1)) * ParallaxServoController.NumberOfChannels.Networked + CInt(xArray(3))
 
       Dim yArray As String() = yString.Split("_"c)
-      yString = CInt(yArray(1)) * 32 + CInt(yArray(3))
+      yString = CInt(yArray(1)) * ParallaxServoController.NumberOfChannels.Networked + CInt(yArray(3))
 
       ' A board has 32 channels, so board * 32 + channel orders by board and then by channel:
       ' "PSC_1_Channel_3" gives 35. Both names must hold numbers at positions 1 and 3, or CInt

@@ -157,31 +157,31 @@ Partial Public Class Project
 		' Pull out the child collection
 		Dim childChannels As List(Of BuisnessLogicLayer.PeerChannel) = pChannel.ChildChannels
 
-		' Update the PscChildChannel through the child collription.
+		' Update the PscChildChannel through the child collection.
 		For Each cChannel As BuisnessLogicLayer.PeerChannel In childChannels
 
 			' Create a pscChildChannel DataRow
-			Dim pcsChildChannelDataRow As PscChildChannelRow = PscChildChannel.NewPscChildChannelRow
+			Dim pscChildChannelDataRow As PscChildChannelRow = PscChildChannel.NewPscChildChannelRow
 
 			' Capturing data from the dataSource of a pscChildChannel 
-			pcsChildChannelDataRow.ChannelId = cChannel.ChannelId
+			pscChildChannelDataRow.ChannelId = cChannel.ChannelId
 			' Child rows take no screen location; only top-level channels store LocationX and
 			' LocationY.
-			pcsChildChannelDataRow.PscId = cChannel.PscId
-			pcsChildChannelDataRow.Position = cChannel.Position
-			pcsChildChannelDataRow.Ramp = cChannel.Ramp
-			pcsChildChannelDataRow.Max = cChannel.Max
-			pcsChildChannelDataRow.Min = cChannel.Min
-			pcsChildChannelDataRow.Delay = cChannel.Delay
-			pcsChildChannelDataRow.Grouped = cChannel.Grouped
-			pcsChildChannelDataRow.Inverse = cChannel.Inverse
+			pscChildChannelDataRow.PscId = cChannel.PscId
+			pscChildChannelDataRow.Position = cChannel.Position
+			pscChildChannelDataRow.Ramp = cChannel.Ramp
+			pscChildChannelDataRow.Max = cChannel.Max
+			pscChildChannelDataRow.Min = cChannel.Min
+			pscChildChannelDataRow.Delay = cChannel.Delay
+			pscChildChannelDataRow.Grouped = cChannel.Grouped
+			pscChildChannelDataRow.Inverse = cChannel.Inverse
 			' This links the child to its parent through FK_PscChannel_PscChildChannel. The
 			' Integer is narrowed to Short here, so a parent key above 32767 cannot be stored.
-			pcsChildChannelDataRow.PscChannelId = identity
+			pscChildChannelDataRow.PscChannelId = identity
 
 
 			' Added the PscChildChannel tables and related table
-			PscChildChannel.Rows.Add(pcsChildChannelDataRow)
+			PscChildChannel.Rows.Add(pscChildChannelDataRow)
 
 		Next
 

@@ -22,7 +22,7 @@ Public Class PscChannelControl
 
 #Region " UserControl deo "
     Private rec As Rectangle
-    Private offsetInRecangle As Point
+    Private offsetInRectangle As Point
     Private dragBoxFromMouseDown As Rectangle
     Private mousePositionInControl As Point
 #End Region
@@ -69,7 +69,7 @@ Public Class PscChannelControl
     End Property
 
 #Region " UserControl deo "
-    Dim ControlDragOccured As Boolean = False
+    Dim ControlDragOccurred As Boolean = False
 #End Region
 
 #End Region
@@ -89,7 +89,7 @@ Public Class PscChannelControl
         ' name matches neither branch and leaves the previous binding in place.
         Dim TypeName As String = DataSource.GetType.Name
         If TypeName = "PscChannel" Then
-            Channel = DirectCast(DataSource, PscChannel)
+            Channel = DataSource
             prChannel = Nothing
             ICh = Channel
         ElseIf TypeName = "PeerChannel" Then
@@ -231,7 +231,7 @@ Public Class PscChannelControl
     End Sub
 
 
-    Private Sub IChnl_RampChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ICh.RampChanged
+    Private Sub ICh_RampChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ICh.RampChanged
         Dim ramp As Integer = DirectCast(sender, IChannel).Ramp
         SetRamp(ramp)
     End Sub
@@ -294,7 +294,7 @@ Public Class PscChannelControl
         End If
     End Sub
 
-    Private Sub PostionTextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtPosition.LostFocus
+    Private Sub PositionTextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtPosition.LostFocus
         If IsNumeric(DirectCast(sender, TextBox).Text) Then ICh.Position = DirectCast(sender, TextBox).Text Else UpdateUI()
     End Sub
 
@@ -372,10 +372,8 @@ Public Class PscChannelControl
         Dim lst As New List(Of String)
         Dim str As String
         Dim PeerChannel As PeerChannel
-        Dim PeerChannels As PeerChannel
         Dim lblText As String = Nothing
         If DataSource IsNot Nothing AndAlso DataSource.GetType().Name = "PeerChannel" Then
-            PeerChannels = DataSource
             For Each PeerChannel In prChannel.ChildChannels
 
                 lst.Add(String.Format("{0}/{1}", PeerChannel.PscId, PeerChannel.ChannelId))
@@ -423,7 +421,7 @@ Public Class PscChannelControl
 
 
                 Try
-                    ControlDragOccured = True
+                    ControlDragOccurred = True
 
                     '	Raise the overlapping events
                     OnViewLocationChange(e)
@@ -453,7 +451,7 @@ Public Class PscChannelControl
         ' Both events are raised on every toolbar mouse-up, whether or not a drag happened.
         OnViewLocationChange(e)
         OnControlMoved(EventArgs.Empty)
-        ControlDragOccured = False
+        ControlDragOccurred = False
     End Sub
 
     Private Sub OnViewLocationChange(ByVal e As EventArgs)
@@ -469,14 +467,14 @@ Public Class PscChannelControl
         Dim PeerChannelMenu As ToolStripMenuItem = DirectCast(sender, ToolStripMenuItem)
         ' The menu item name is split on "_". Its fourth part (index 3) must be the numeric id of
         ' the child channel.
-        Dim PeerChannelSpit() As String = Split(PeerChannelMenu.Name, "_")
+        Dim PeerChannelSplit() As String = Split(PeerChannelMenu.Name, "_")
 
         If PeerChannelMenu.Checked = True Then
             PeerChannelMenu.Checked = False
 
             ' The cast requires this control to be bound to a PeerChannel. Unchecking removes that
             ' child, and UnGroup carries the removed channel.
-            Dim psc As PscChannel = CType(DataSource, PeerChannel).RemovePeerChild(CInt(PeerChannelSpit(3)))
+            Dim psc As PscChannel = CType(DataSource, PeerChannel).RemovePeerChild(CInt(PeerChannelSplit(3)))
 
             OnUngroup(New PscChannelEventArgs(PeerChannelMenu.Name, psc))
         Else
@@ -499,9 +497,9 @@ Public Class PscChannelControl
 #Region " Center Menu "
 
     Private Sub CenterToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CenterToolStripMenuItem.Click
-        ' 750 is the midpoint of the designer range 250..1250, (250 + 1250) / 2. It is not
+        ' The default position, 750, is the midpoint of the designer range 250..1250. It is not
         ' recomputed when Min or Max change.
-        ICh.Position = 750
+        ICh.Position = DefaultValues.Position
         ICh.move()
 
     End Sub

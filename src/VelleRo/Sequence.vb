@@ -22,7 +22,7 @@ Partial Class Sequence
     Try
       ' Delay becomes the arm position's pause. Each channel's own Delay is stored as its joint
       ' row's pause.
-      sequenceid = NewArmPostion(Delay)
+      sequenceid = NewArmPosition(Delay)
       index = 0
       For Each channel As BuisnessLogicLayer.PscChannel In ch
         NewJointPosition(sequenceid, index, channel)
@@ -196,7 +196,7 @@ Partial Class Sequence
           For seq2 As Int32 = sequencefirst To sequencelast
             ' Step numbers are one-based, but the list holds zero-based row indexes. For example,
             ' "2-4,7" becomes 1, 2, 3, 6.
-            sequencelist.Add(CInt(seq2 - 1))
+            sequencelist.Add(seq2 - 1)
           Next
         Else
           sequencelist.Add(CInt(seq - 1))
@@ -299,7 +299,6 @@ Partial Class Sequence
   ''' <returns>Returns boolean</returns>
   ''' <remarks></remarks>
   Public Function Delete(ByVal RecordNumber As Int32) As Boolean
-    Dim ok As Boolean = True
     ' Delete takes a one-based record number, unlike LoadPositions and Update.
     Dim ArmPositionRow As ArmPositionsRow = ArmPositions(RecordNumber - 1)
     'get jointpositions and iterate through  deleting each joint position
@@ -320,7 +319,7 @@ Partial Class Sequence
     ' The events fire only after both the joint rows and the arm row are gone.
     OnSequenceChanged(EventArgs.Empty)
     OnSortGrid(EventArgs.Empty)
-    Return ok
+    Return True
   End Function
 
   ''' <summary>
@@ -328,7 +327,7 @@ Partial Class Sequence
   ''' </summary>
   ''' <returns>ArmPositionID</returns>
   ''' <remarks></remarks>
-  Private Function NewArmPostion(ByVal pause As Int32) As Int32
+  Private Function NewArmPosition(ByVal pause As Int32) As Int32
     Dim row As ArmPositionsRow = ArmPositions.NewArmPositionsRow
     row.Pause = pause
     ArmPositions.Rows.Add(row)
@@ -401,7 +400,7 @@ Partial Class Sequence
     'Get the sequence to be executed
     sequencelist = SplitSequenceString(sequenceString)
 
-    Dim ArmRows() As JointPositionsRow
+    Dim jointRows() As JointPositionsRow
     'iterate through the sequence execting each record
     For Each Seq As Integer In sequencelist
 
@@ -409,12 +408,11 @@ Partial Class Sequence
 
       Dim delay As Integer = CInt(armposition.Pause)
       'get the jointpositions for the sequence
-      ArmRows = CType(armposition.GetChildRows("ArmPositions_JointPositions"), JointPositionsRow())
+      jointRows = CType(armposition.GetChildRows("ArmPositions_JointPositions"), JointPositionsRow())
 
       'for each row load its data into the pscchannel object
-      For Each row As JointPositionsRow In ArmRows
+      For Each row As JointPositionsRow In jointRows
         Dim pulse As Int32 = CInt(row.Position)
-        Dim invert As Boolean = False
         'get the inverted position
         For Each channel As PscChannelControl In pc
           ' The stored position is written to the export as is, unless the matching channel is
@@ -423,7 +421,6 @@ Partial Class Sequence
             'if the channel is inverted then calculate the inverted position
             If channel.DataSource.Inverse Then
               pulse = BuisnessLogicLayer.Globals.Inverse(channel.DataSource.Max, channel.DataSource.Min, pulse)
-              invert = True
             End If
           End If
         Next

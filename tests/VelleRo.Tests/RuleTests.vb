@@ -9,7 +9,7 @@ Public Class RuleTests
         Assert.Throws(Of IOException)(Function() board.Ping())
         Assert.Equal(ParallaxServoController.BaudRate.N38k4, board.SetBaud(ParallaxServoController.BaudRate.N38k4))
         Assert.Equal(ParallaxServoController.BaudRate.N2400, board.Baud)
-        board.PositonCommandHandler(Me, New PscEventArgs(New PscChannel(1, 0)))
+        board.PositionCommandHandler(Me, New PscEventArgs(New PscChannel(1, 0)))
         Threading.Thread.Sleep(300)
         Assert.Equal(mark, LogLines(0).Count)
     End Sub

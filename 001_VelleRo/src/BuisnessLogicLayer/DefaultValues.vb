@@ -47,7 +47,7 @@ Public Class DefaultValues
         Return False
     End Function
     Public Shared Function Delay() As Integer
-        ' Milliseconds PositonCommandHandler waits before every position command.
+        ' Milliseconds PositionCommandHandler waits before every position command.
         Return 1
     End Function
     Public Shared Function Grouped() As Boolean

@@ -8,7 +8,7 @@ Namespace BuisnessLogicLayer
 
 ''' <summary>
 ''' Holds one board's port, speed, version and channel list. Every channel or group created through
-''' it has PositionCommand routed to PositonCommandHandler, which writes to this object's serial
+''' it has PositionCommand routed to PositionCommandHandler, which writes to this object's serial
 ''' port.
 ''' </summary>
 Public Class ParallaxServoController
@@ -168,7 +168,7 @@ Public Class ParallaxServoController
         Dim Channel As PscChannel = New PscChannel(ChannelId, Id)
 
         ' Wire the event handler to the channel
-        AddHandler Channel.PositionCommand, AddressOf PositonCommandHandler
+        AddHandler Channel.PositionCommand, AddressOf PositionCommandHandler
 
         _channels.Add(Channel)
 
@@ -188,7 +188,7 @@ Public Class ParallaxServoController
          channel.Position, channel.Ramp, channel.Inverse, channel.Delay, channel.Grouped)
 
         ' Wire the event handler to the channel
-        AddHandler newChannel.PositionCommand, AddressOf PositonCommandHandler
+        AddHandler newChannel.PositionCommand, AddressOf PositionCommandHandler
 
         _channels.Add(newChannel)
 
@@ -212,8 +212,8 @@ Public Class ParallaxServoController
 
         ' Only the group and its item 0 are wired here. Children added later are wired one at a
         ' time in AddPeerChild.
-        AddHandler PeerGroup.PositionCommand, AddressOf PositonCommandHandler
-        AddHandler PeerGroup.Item(0).PositionCommand, AddressOf PositonCommandHandler
+        AddHandler PeerGroup.PositionCommand, AddressOf PositionCommandHandler
+        AddHandler PeerGroup.Item(0).PositionCommand, AddressOf PositionCommandHandler
 
         Return PeerGroup
 
@@ -225,7 +225,7 @@ Public Class ParallaxServoController
         Dim index As Integer = PeerChannel.AddPeerChild(Group, NewChild)
 
         ' Wire the child channels to the event handler
-        AddHandler Group.Item(index).PositionCommand, AddressOf PositonCommandHandler
+        AddHandler Group.Item(index).PositionCommand, AddressOf PositionCommandHandler
 
         Return Group
 
@@ -400,7 +400,7 @@ Public Class ParallaxServoController
     ''' Sends nothing while the port is closed. Each command waits DefaultValues.Delay ms and is
     ''' then written as "!SC" plus the five formatted bytes.
     ''' </summary>
-    Public Sub PositonCommandHandler(ByVal sender As Object, ByVal e As PscEventArgs)
+    Public Sub PositionCommandHandler(ByVal sender As Object, ByVal e As PscEventArgs)
 
         If IsSerialPortOpen() Then
 
@@ -423,15 +423,15 @@ Public Class ParallaxServoController
     ''' 255.
     ''' </summary>
     Public Shared Function FormatPscPositionCommand(ByVal channel As Integer, ByVal ramp As Integer, _
-                                                     ByVal postion As Integer) As Byte()
+                                                     ByVal position As Integer) As Byte()
 
         Dim output(4) As Byte
 
         output(0) = CByte(channel)
         output(1) = CByte(ramp)
-        output(2) = CByte(postion And &HFF)
+        output(2) = CByte(position And &HFF)
         ' The mask leaves a multiple of 256, so the division is exact: 512 / 256 = 2.
-        output(3) = CByte((postion And &HFF00) / 256)
+        output(3) = CByte((position And &HFF00) / 256)
         output(4) = CByte(13)
 
         Return output

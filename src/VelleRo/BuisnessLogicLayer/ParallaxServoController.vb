@@ -146,7 +146,7 @@ Public Class ParallaxServoController
     ''' Hands a channel's position commands and position reports on to this board.
     ''' </summary>
     Private Sub WireChannel(ByVal channel As PscChannel)
-        AddHandler channel.PositionCommand, AddressOf PositonCommandHandler
+        AddHandler channel.PositionCommand, AddressOf PositionCommandHandler
         AddHandler CType(channel, IChannel).ReportServoPositionRequest, AddressOf ReportServoPosition
     End Sub
 
@@ -156,7 +156,7 @@ Public Class ParallaxServoController
     ''' </summary>
     Public Function CreatePeerGroup(ByVal master As PscChannel, ByVal child As PscChannel) As PeerChannel
         Dim peerGroup As PeerChannel = PeerChannel.CreateNewGroup(master, child)
-        AddHandler peerGroup.PositionCommand, AddressOf PositonCommandHandler
+        AddHandler peerGroup.PositionCommand, AddressOf PositionCommandHandler
         AddHandler CType(peerGroup, IChannel).ReportServoPositionRequest, AddressOf ReportServoPosition
         WireChannel(peerGroup.ChildChannel(0))
         Return peerGroup
@@ -310,7 +310,7 @@ Public Class ParallaxServoController
 
     End Function
 
-    Public Sub PositonCommandHandler(ByVal sender As Object, ByVal e As PscEventArgs)
+    Public Sub PositionCommandHandler(ByVal sender As Object, ByVal e As PscEventArgs)
 
         If IsSerialPortOpen Then
 
@@ -327,16 +327,16 @@ Public Class ParallaxServoController
     ''' Frame layout: channel, ramp, position low byte, position high byte, CR; 750 gives $EE,$02.
     ''' Channel and ramp must fit in a byte, or the conversion to Byte throws OverflowException.
     ''' </summary>
-    Public Shared Function FormatPscPositionCommand(ByVal channel As Integer, ByVal ramp As Integer, ByVal postion As Integer) As Byte()
+    Public Shared Function FormatPscPositionCommand(ByVal channel As Integer, ByVal ramp As Integer, ByVal position As Integer) As Byte()
 
         Dim data As Byte() = New Byte(4) {}
 
         data(0) = channel
         data(1) = ramp
-        data(2) = (postion And &HFF)
+        data(2) = (position And &HFF)
         ' The division yields a Double that is converted back to Byte; the mask keeps it within
         ' 0..255.
-        data(3) = (postion And &HFF00) / &H100
+        data(3) = (position And &HFF00) / &H100
         data(4) = Asc(ControlChars.Cr)
 
         Return data

@@ -232,8 +232,7 @@ Namespace BuisnessLogicLayer
         ''' Returns Nothing, not a default channel.
         ''' </summary>
         Public Shared Function Empty() As PscChannel
-            Dim pscChannel As PscChannel = Nothing
-            Return pscChannel
+            Return Nothing
         End Function
 #End Region
     End Class
@@ -319,7 +318,6 @@ Namespace BuisnessLogicLayer
             child.Position = parent.Position
             child.Max = parent.Max
             child.Min = parent.Min
-            Dim newOffset As Integer = 0
             Dim peerChild As New PeerChannel(child, Offset)
             _childChannels.Add(peerChild)
         End Sub
@@ -403,7 +401,6 @@ Namespace BuisnessLogicLayer
         ''' updated before MaxChanged is raised, so listeners see the whole group changed.
         ''' </summary>
         Overrides Sub OnMaxChanged(ByVal e As System.EventArgs)
-            Dim currentMax As Integer = Me.Max
             Dim peer As PeerChannel
             For Each peer In _childChannels
                 peer.Max = Max + peer.Offset
@@ -411,7 +408,6 @@ Namespace BuisnessLogicLayer
             MyBase.OnMaxChanged(e)
         End Sub
         Overrides Sub OnMinChanged(ByVal e As System.EventArgs)
-            Dim currentMin As Integer = Me.Min
             Dim peer As PeerChannel
             For Each peer In _childChannels
                 peer.Min = Min + peer.Offset
@@ -423,7 +419,6 @@ Namespace BuisnessLogicLayer
         ''' leader.
         ''' </summary>
         Overrides Sub OnPositionChanged(ByVal e As System.EventArgs)
-            Dim temp As Integer = Me.Position
             Dim peer As PeerChannel
             For Each peer In _childChannels
                 peer.Position = Position + peer.Offset
@@ -445,7 +440,6 @@ Namespace BuisnessLogicLayer
         ''' Inversion is not passed on to followers.
         ''' </summary>
         Overrides Sub OnInverseChanged(ByVal e As System.EventArgs)
-            Dim temp As Boolean = Me.Inverse
             MyBase.OnInverseChanged(e)
         End Sub
 #End Region

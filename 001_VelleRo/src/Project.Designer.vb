@@ -328,21 +328,21 @@ Public Class Project
     '''<summary>
     ''' Updates the psc and pscChannel dataSet table.
     '''</summary>
-    Public Sub OnUpdateProject(ByVal psc As List(Of BuisnessLogicLayer.ParallaxServoController), ByVal pscChannelContrls As List(Of PscChannelControl))
+    Public Sub OnUpdateProject(ByVal psc As List(Of BuisnessLogicLayer.ParallaxServoController), ByVal pscChannelControls As List(Of PscChannelControl))
         Me.Clear()
         RefreshPscTable(psc)
-        RefreshPscChannel(pscChannelContrls)
+        RefreshPscChannel(pscChannelControls)
         
     End Sub
     
     '''<summary>
     ''' Updates the PscChannel dataSet table.
     '''</summary>
-    Private Sub RefreshPscChannel(ByVal pscChannelContrls As List(Of PscChannelControl))
+    Private Sub RefreshPscChannel(ByVal pscChannelControls As List(Of PscChannelControl))
         Me.PscChildChannel.Clear()
         Me.PscChannel.Rows.Clear()
         Me._changed = True
-        For Each ctrl As PscChannelControl In pscChannelContrls
+        For Each ctrl As PscChannelControl In pscChannelControls
             Dim drPscChannel As PscChannelRow = Me.PscChannel.NewPscChannelRow()
             drPscChannel.ChannelId = CType(ctrl.DataSource.ChannelId, Short)
             drPscChannel.LocationX = ctrl.Location.X

@@ -57,12 +57,12 @@ Partial Public Class Project
 	'''		This method will update the dataset on a Project Change Event.
 	''' </summary>
 	''' <param name="psc">A Generic List item containing Psc in a Current Project.</param>
-	''' <param name="pscChannelContrls">A Generic List Item containing PscChannel controls in a current Project.</param>
+	''' <param name="pscChannelControls">A Generic List Item containing PscChannel controls in a current Project.</param>
 	''' <remarks>
 	'''     This Update method will take all the lastest updates of a Project and 
 	'''     entire it into the project dataset.
 	''' </remarks>
-	Public Sub OnUpdateProject(ByVal psc As List(Of BuisnessLogicLayer.ParallaxServoController), ByVal pscChannelContrls As List(Of PscChannelControl))
+	Public Sub OnUpdateProject(ByVal psc As List(Of BuisnessLogicLayer.ParallaxServoController), ByVal pscChannelControls As List(Of PscChannelControl))
 
 		' Clear the dataset so it can be updated with the latest change 
 		Clear()
@@ -71,7 +71,7 @@ Partial Public Class Project
 		RefreshPscTable(psc)
 		' Clear() has already emptied all three tables, and the channel refresh empties its two
 		' tables again before refilling them.
-		RefreshPscChannel(pscChannelContrls)
+		RefreshPscChannel(pscChannelControls)
 
 	End Sub
 
@@ -79,14 +79,14 @@ Partial Public Class Project
 	'''     This sub will update The PscChannel and PscChildChannel tables on 
 	'''     a Project Change Event.
 	''' </summary>
-	''' <param name="pscChannelContrls">
+	''' <param name="pscChannelControls">
 	'''     A Generic List Item containing PscChannel controls in a current Project.
 	'''     This list is containing to the most cart location for the access to 
 	'''     PscChannel data
 	''' </param>
 	''' <remarks>
 	''' </remarks>
-	Private Sub RefreshPscChannel(ByVal pscChannelContrls As List(Of PscChannelControl))
+	Private Sub RefreshPscChannel(ByVal pscChannelControls As List(Of PscChannelControl))
 
 		' Clear the Child channel table
 		PscChildChannel.Clear()
@@ -98,7 +98,7 @@ Partial Public Class Project
 		_changed = True
 
 		' update the each PscChannel row to new values
-		For Each pscChannelControl As PscChannelControl In pscChannelContrls
+		For Each pscChannelControl As PscChannelControl In pscChannelControls
 
 			' PscChannelId is an AutoIncrement column, so the new row gets its key from the table
 			' and that key is never copied from the control.

@@ -46,7 +46,7 @@ Public Class ParallaxServoControllerFactory
 
     Private Function GetParallaxServoControllers(ByVal SerialPortNames As List(Of String)) As List(Of ParallaxServoController)
 
-        Dim portName As String = 0
+        Dim portName As String
         Dim pscVersion As String
         Try
 

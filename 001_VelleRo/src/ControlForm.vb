@@ -559,12 +559,7 @@ Public Class ControlForm
 
     Private Sub Add_Click(ByVal sender As Object, ByVal e As EventArgs) Handles AddButton.Click
         Dim cc As New List(Of PscChannel)
-        ' An empty box counts as 1; any other text must be numeric.
-        If txtSequenceDelay.Text <> "" AndAlso Not IsNumeric(txtSequenceDelay.Text) Then
-            MessageBox.Show("Enter a delay!")
-            txtSequenceDelay.Focus()
-            Return
-        End If
+        If Not SequenceDelayIsNumber() Then Return
         Dim dSec As Integer = CInt(IIf(txtSequenceDelay.Text = "", 1, txtSequenceDelay.Text))
         Dim changed As Boolean = False
         For Each c As PscChannelControl In channelControls
@@ -582,11 +577,7 @@ Public Class ControlForm
     End Sub
 
     Private Sub Update_Click(ByVal sender As Object, ByVal e As EventArgs) Handles UpdateButton.Click
-        If txtSequenceDelay.Text <> "" AndAlso Not IsNumeric(txtSequenceDelay.Text) Then
-            MessageBox.Show("Enter a delay!")
-            txtSequenceDelay.Focus()
-            Return
-        End If
+        If Not SequenceDelayIsNumber() Then Return
         Dim dSec As Integer = CInt(IIf(txtSequenceDelay.Text = "", 1, txtSequenceDelay.Text))
         Try
             Dim cc As List(Of PscChannel) = GetPscChannelsFromControls()
@@ -648,6 +639,19 @@ Public Class ControlForm
 
 
     End Sub
+
+    ''' <summary>
+    ''' An empty delay box counts as 1; any other text must be numeric, or the user is asked for a
+    ''' delay.
+    ''' </summary>
+    Private Function SequenceDelayIsNumber() As Boolean
+        If txtSequenceDelay.Text <> "" AndAlso Not IsNumeric(txtSequenceDelay.Text) Then
+            MessageBox.Show("Enter a delay!")
+            txtSequenceDelay.Focus()
+            Return False
+        End If
+        Return True
+    End Function
 
     Private Function GetPscChannelsFromControls() As List(Of PscChannel)
         Dim cc As New List(Of PscChannel)

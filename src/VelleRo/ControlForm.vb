@@ -602,11 +602,7 @@ Public Class ControlForm
   Private Sub Add_Click(ByVal sender As Object, ByVal e As EventArgs) Handles AddButton.Click
     Dim channelList As New List(Of PscChannel)
     ' Empty text gives a delay of 1. Any other text is converted implicitly and must be numeric.
-    If txtSequenceDelay.Text <> "" AndAlso Not IsNumeric(txtSequenceDelay.Text) Then
-      MessageBox.Show("Enter a delay!")
-      txtSequenceDelay.Focus()
-      Return
-    End If
+    If Not SequenceDelayIsNumber() Then Return
     Dim sequenceDelay As Integer = IIf(txtSequenceDelay.Text = "", 1, txtSequenceDelay.Text)
 
     'check for changes
@@ -629,11 +625,7 @@ Public Class ControlForm
 
   Private Sub Update_Click(ByVal sender As Object, ByVal e As EventArgs) Handles UpdateButton.Click
 
-    If txtSequenceDelay.Text <> "" AndAlso Not IsNumeric(txtSequenceDelay.Text) Then
-      MessageBox.Show("Enter a delay!")
-      txtSequenceDelay.Focus()
-      Return
-    End If
+    If Not SequenceDelayIsNumber() Then Return
     Dim sequenceDelay As Integer = IIf(txtSequenceDelay.Text = "", 1, txtSequenceDelay.Text)
 
     'check for changes
@@ -691,6 +683,19 @@ Public Class ControlForm
     SequenceToolStrip.Update()
 
   End Sub
+
+  ''' <summary>
+  ''' An empty delay box counts as 1; any other text must be numeric, or the user is asked for a
+  ''' delay.
+  ''' </summary>
+  Private Function SequenceDelayIsNumber() As Boolean
+    If txtSequenceDelay.Text <> "" AndAlso Not IsNumeric(txtSequenceDelay.Text) Then
+      MessageBox.Show("Enter a delay!")
+      txtSequenceDelay.Focus()
+      Return False
+    End If
+    Return True
+  End Function
 
   Private Function GetPscChannelsFromControls() As List(Of PscChannel)
     Dim selectedChannels As New List(Of PscChannel)

@@ -104,6 +104,11 @@ Public Class ControlForm
     End Sub
 
     Private Sub Sequence1_HighLightRow(ByVal sender As Object, ByVal e As SequenceEventArgs) Handles Sequence1.HighLightRow
+        ' During a run this is raised on the worker; the grid is changed on the window's own thread.
+        If InvokeRequired Then
+            Invoke(New RecordSetEventHandler(AddressOf Sequence1_HighLightRow), sender, e)
+            Return
+        End If
         For i As Integer = 0 To DataGridView1.RowCount - 1
             Dim r As DataGridViewRow = DataGridView1.Rows(i)
             ' Cells(0) is the first column in the collection, ArmPositionID, even if the user
@@ -667,6 +672,10 @@ Public Class ControlForm
 #End Region
 
     Private Sub Sequence1_RecordChanged(ByVal sender As Object, ByVal e As SequenceEventArgs) Handles Sequence1.RecordChanged
+        If InvokeRequired Then
+            Invoke(New RecordSetEventHandler(AddressOf Sequence1_RecordChanged), sender, e)
+            Return
+        End If
         txtSequenceDelay.Text = CStr(e.SequenceDelay)
     End Sub
 

@@ -129,6 +129,11 @@ Public Class ControlForm
   End Sub
 
   Private Sub Sequence1_HighLightRow(ByVal sender As Object, ByVal e As SequenceEventArgs) Handles Sequence1.HighLightRow
+    ' During a run this is raised on the worker; the grid is changed on the window's own thread.
+    If InvokeRequired Then
+      Invoke(New RecordSetEventHandler(AddressOf Sequence1_HighLightRow), sender, e)
+      Return
+    End If
     Dim i As Integer = 0
 
     Dim row As DataGridViewRow
@@ -712,6 +717,10 @@ Public Class ControlForm
   End Function
 
   Private Sub Sequence1_RecordChanged(ByVal sender As Object, ByVal e As SequenceEventArgs) Handles Sequence1.RecordChanged
+    If InvokeRequired Then
+      Invoke(New RecordSetEventHandler(AddressOf Sequence1_RecordChanged), sender, e)
+      Return
+    End If
     Me.txtSequenceDelay.Text = e.SequenceDelay
   End Sub
 
